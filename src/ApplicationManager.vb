@@ -162,7 +162,12 @@ Public Class ApplicationManager
         Dim dbstr As DD.Data.JetDBConnectionStringBuilder = New DD.Data.JetDBConnectionStringBuilder
         dbstr.DataSource = dbFile
         dbstr.DatabasePassword = Password
-
+        If Manager.ProgramEngine.ConnectionString Is Nothing OrElse Manager.ProgramEngine.ConnectionString.Trim.Length = 0 Then
+            Manager.ProgramEngine.ConnectionString = dbstr.ConnectionString
+        End If
+        If Manager.ProgramEngine.ConnectionState = ConnectionState.Closed Then
+            Manager.ProgramEngine.ConnectionOpen()
+        End If
     End Sub
 
     Protected Overloads Overrides Sub InitializeWorkstation()

@@ -557,16 +557,16 @@ Public Class ExportData
 
                 WriteDLS1ToXML(syncForm)
 
-            Case ApplicationManager.ApplicationSource.MasterFile
+            Case ApplicationManager.ApplicationSource.Master
 
                 'What format is needed
                 Select Case ApplicationManager.Format
 
-                    Case ApplicationManager.FileFormat.CSV
+                    Case ApplicationManager.FileFormat.CSVFormat
 
                         WriteMasterToCSV(syncForm)
 
-                    Case ApplicationManager.FileFormat.XML
+                    Case ApplicationManager.FileFormat.XMLFormat
 
                         WriteMasterToXML(syncForm)
 

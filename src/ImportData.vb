@@ -1,8 +1,8 @@
-Imports RENLAVO.Business
-Imports RENLAVO.Data
-Imports RENLAVO.Master.Business
-Imports RENLAVO.Master.UI
-Imports RENLAVO.UI
+Imports DD.Business
+Imports DD.Data
+Imports DD.Master.Business
+Imports DD.Master.UI
+Imports DD.UI
 Imports System.IO
 Imports Wages = dd.Sinc.Business.Wages
 
@@ -832,6 +832,13 @@ Public Class ImportData
                     End If
                     DirectCast(syncForm.Controls("lblName"), Label).Text = "Workers . . . ."
                     AddWorkersRecord(node, syncForm)
+                Case "WorkerPayFields"
+                    If _CloseForm = True Then
+                        DDApplication.Manager.MasterEngine.ConnectionClose()
+                        Exit Sub
+                    End If
+                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Worker Pay Fields . . . ."
+                    AddWorkerPayFieldRecord(node, syncForm)
                 Case "Settings"
                     If _CloseForm = True Then
                         DDApplication.Manager.MasterEngine.ConnectionClose()

@@ -81,7 +81,7 @@ Namespace Business.Wages
 #End Region
 
 #Region " List Methods "
-        Public Overridable Function GetList() As List(Of JobDescriptions)
+        Public Overridable Overloads Function GetList() As List(Of JobDescriptions)
             Return GetList(DataEngine)
         End Function
 

@@ -65,7 +65,7 @@ Namespace Business.Wages
 #End Region
 
 #Region " List Methods "
-        Public Overridable Function GetList() As List(Of Language)
+        Public Overridable Overloads Function GetList() As List(Of Language)
             Return GetList(DataEngine)
         End Function
 

@@ -344,7 +344,7 @@ Namespace Business.Wages
 #End Region
 
 #Region " List Methods "
-        Public Overridable Function GetList() As List(Of PayScreenFields)
+        Public Overridable Overloads Function GetList() As List(Of PayScreenFields)
             Return GetList(DataEngine)
         End Function
 

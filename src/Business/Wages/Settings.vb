@@ -76,7 +76,7 @@ Namespace Business.Wages
 #End Region
 
 #Region " List Methods "
-        Public Overridable Function GetList() As List(Of Settings)
+        Public Overridable Overloads Function GetList() As List(Of Settings)
             Return GetList(DataEngine)
         End Function
 

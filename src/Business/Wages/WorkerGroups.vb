@@ -81,7 +81,7 @@ Namespace Business.Wages
 #End Region
 
 #Region " List Methods "
-        Public Overridable Function GetList() As List(Of WorkerGroups)
+        Public Overridable Overloads Function GetList() As List(Of WorkerGroups)
             Return GetList(DataEngine)
         End Function
 

@@ -105,7 +105,7 @@ Namespace Business.Wages
 #End Region
 
 #Region " List Methods "
-        Public Overridable Function GetList() As List(Of WorkerPayFields)
+        Public Overridable Overloads Function GetList() As List(Of WorkerPayFields)
             Return GetList(DataEngine)
         End Function
 

@@ -1,5 +1,5 @@
 Imports dd.Sinc
-Namespace Global.renlavo.Sinc.Business.Wages
+Namespace Business.Wages
 ''' <summary>
 ''' Business object for one worker row. Each column is a typed DataField declared below, built in
 ''' the constructor, listed in AddDataFields and, for text columns, given a length rule in
