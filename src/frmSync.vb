@@ -64,7 +64,11 @@ Public Class frmSync
         Else
             import.ImportXML(Me)
         End If
-        lblName.Text = "Imported " & txtFile.Text
+        If IO.File.Exists(import.WorkingFilename) Then
+            lblName.Text = "Imported " & import.WorkingFilename
+        Else
+            lblName.Text = "Working file not found: " & import.WorkingFilename
+        End If
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
