@@ -47,21 +47,17 @@ Public Class frmSync
         End If
 
         Dim import As New ImportData
-        If ApplicationManager.Format = ApplicationManager.FileFormat.CSVFormat Then
-            ApplicationManager.OpenMasterConnection(ApplicationManager.CurrentDbName)
-            ApplicationManager.OpenProgramConnection(ApplicationManager.CurrentDbName)
-        Else
-            ApplicationManager.OpenMasterConnection(ApplicationManager.CurrentDbName)
-            If ApplicationManager.DefaultDistrict Is Nothing Then
-                ApplicationManager.DefaultDistrict = DD.Business.BusinessBase.GetList(Of DD.Business.District)(DD.DDApplication.Manager.MasterEngine)(0)
-            End If
-        End If
         import.DbFilename = ApplicationManager.CurrentDbName
         import.Password = ApplicationManager.Password
         import.WorkingFilename = txtFile.Text
+        ApplicationManager.OpenMasterConnection(ApplicationManager.CurrentDbName)
         If ApplicationManager.Format = ApplicationManager.FileFormat.CSVFormat Then
+            ApplicationManager.OpenProgramConnection(ApplicationManager.CurrentDbName)
             import.ImportCSV(Me, import.WorkingFilename)
         Else
+            If ApplicationManager.DefaultDistrict Is Nothing Then
+                ApplicationManager.DefaultDistrict = DD.Business.BusinessBase.GetList(Of DD.Business.District)(DD.DDApplication.Manager.MasterEngine)(0)
+            End If
             import.ImportXML(Me)
         End If
         If IO.File.Exists(import.WorkingFilename) Then
