@@ -55,12 +55,16 @@ Public Class ExportData
             _writer = New StreamWriter(WorkingFilename)
         End If
 
-        If CreateCSVFile(syncForm) = False Then Return False
+        Try
+            If CreateCSVFile(syncForm) = False Then Return False
 
-        _writer.Flush()
-        _writer.Close()
-        ' Clearing the writer makes the next call start a new file.
-        _writer = Nothing
+            _writer.Flush()
+        Finally
+            _writer.Close()
+            ' Clearing the writer makes the next call start a new file, also after a section
+            ' failed.
+            _writer = Nothing
+        End Try
 
         Return True
 
@@ -97,11 +101,11 @@ Public Class ExportData
             _writer.WriteLine("JobDescr,Descr")
             'TableID,Description
             For Each CoinRow As DataRow In dtable.Rows
-                ' Values are joined with bare commas and no quoting, so a comma inside a
-                ' Description becomes an extra column for the importer.
+                ' Values are joined with commas; QuoteCSVText quotes a Description holding a
+                ' comma, so that the importer reads it as one column.
                 If CType(CoinRow("LegacyId"), String).Trim.Length > 0 Then
                     'JobDescr,Descr
-                    _writer.WriteLine(CType(CoinRow("LegacyId"), String) & "," & CType(CoinRow("Description"), String))
+                    _writer.WriteLine(QuoteCSVText(CoinRow("LegacyId")) & "," & QuoteCSVText(CoinRow("Description")))
                 End If
             Next
         End If
@@ -124,7 +128,7 @@ Public Class ExportData
             For Each CoinRow As DataRow In dtable.Rows
                 If CType(CoinRow("LegacyId"), String).Trim.Length > 0 Then
                     'CoinGroup,Descr
-                    _writer.WriteLine(CType(CoinRow("LegacyId"), String) & "," & CType(CoinRow("Description"), String))
+                    _writer.WriteLine(QuoteCSVText(CoinRow("LegacyId")) & "," & QuoteCSVText(CoinRow("Description")))
                 End If
             Next
         End If
@@ -162,33 +166,32 @@ Public Class ExportData
             For Each row In farmTable.Rows
                 If CType(row("LegacyId"), String).Trim.Length > 0 Then
                     'Company Stuff
-                    _writer.Write(CType(row("LegacyId"), String) & ",")
+                    _writer.Write(QuoteCSVText(row("LegacyId")) & ",")
                     For Each rw In CompanyTable.Rows
                         If (CType(row("CompanyId"), String) = CType(rw("CompanyId"), String)) Then
-                            _writer.Write(CType(rw("Description"), String) & ",")
+                            _writer.Write(QuoteCSVText(rw("Description")) & ",")
                         End If
                     Next
-                    _writer.Write(CType(row("Description"), String) & ",")
+                    _writer.Write(QuoteCSVText(row("Description")) & ",")
                     For Each re In CompanyTable.Rows
                         If (CType(row("CompanyId"), String) = CType(re("CompanyId"), String)) Then
-                            _writer.Write(CType(re("PAYERefNumber"), String) & "," & CType(re("UIFRefNumber"), String) & "," & CType(re("CompanyRegistration"), String) & ",")
+                            _writer.Write(QuoteCSVText(re("PAYERefNumber")) & "," & QuoteCSVText(re("UIFRefNumber")) & "," & QuoteCSVText(re("CompanyRegistration")) & ",")
                         End If
                     Next
 
-                    _writer.Write(CType(row("ContactPerson"), String) & "," & CType(row("Telephone"), String) & "," & CType(row("Fax"), String) & "," & CType(row("Email"), String) & "," & CType(row("PostalAddress1"), String) & "," & CType(row("PostalAddress2"), String) & "," & CType(row("PostalAddress3"), String) & "," & CType(row("PostalAddress4"), String) & "," & CType(row("PostalCode"), String) & "," & CType(row("PhysicalAddress1"), String) & "," & CType(row("PhysicalAddress2"), String) & "," & CType(row("PhysicalAddress3"), String) & "," & CType(row("PhysicalAddress4"), String) & "," & CType(row("PhysicalCode"), String) & ",")
-                    ' BalanceYearEndDate must hold a date, since a null value cannot convert to
-                    ' Date.
-                    _writer.Write(ConvertDateToText(CType(row("BalanceYearEndDate"), Date), "/") & ",")
+                    _writer.Write(QuoteCSVText(row("ContactPerson")) & "," & QuoteCSVText(row("Telephone")) & "," & QuoteCSVText(row("Fax")) & "," & QuoteCSVText(row("Email")) & "," & QuoteCSVText(row("PostalAddress1")) & "," & QuoteCSVText(row("PostalAddress2")) & "," & QuoteCSVText(row("PostalAddress3")) & "," & QuoteCSVText(row("PostalAddress4")) & "," & QuoteCSVText(row("PostalCode")) & "," & QuoteCSVText(row("PhysicalAddress1")) & "," & QuoteCSVText(row("PhysicalAddress2")) & "," & QuoteCSVText(row("PhysicalAddress3")) & "," & QuoteCSVText(row("PhysicalAddress4")) & "," & QuoteCSVText(row("PhysicalCode")) & ",")
+                    ' An empty BalanceYearEndDate is written as an empty text.
+                    _writer.Write(ConvertDateToText(row("BalanceYearEndDate"), "/") & ",")
                     _writer.Write(ConvertBoolToText(CType(row("EnvelopeR50Change"), Boolean)) & ",")
-                    _writer.Write(CType(row("EnvelopeBigBankNote"), String) & ",")
+                    _writer.Write(QuoteCSVText(row("EnvelopeBigBankNote")) & ",")
                     For Each rt In CompanyTable.Rows
                         If (CType(row("CompanyId"), String) = CType(rt("CompanyId"), String)) Then
                             _writer.Write(ConvertBoolToText(CType(rt("DiplomaticIndemnity"), Boolean)) & ",")
-                            _writer.Write(CType(rt("IRP5Number"), String) & ",")
+                            _writer.Write(QuoteCSVText(rt("IRP5Number")) & ",")
                         End If
                     Next
-                    _writer.Write(CType(row("CompanyCode"), String) & "," & CType(row("CompName"), String) & "," & CType(row("CompanyAccountNumber"), String) & "," & CType(row("UserRef"), String) & "," & CType(row("ACBService"), String) & "," & CType(row("BankLanguage"), String) & "," & CType(row("BankClass"), String) & "," & CType(row("TaxCode"), String) & "," & CType(row("BatchNo"), String) & "," & CType(row("Test"), String) & "," & CType(row("PayMethod"), String) & "," & CType(row("BankCode"), String) & ",")
-                    _writer.WriteLine(CType(row("SickDaysInFirstMonths"), String) & "," & CType(row("SickFirstMonths"), String) & "," & CType(row("SickDaysInYearsCycle"), String) & "," & CType(row("SickYearsCycle"), String) & "," & CType(row("VacationDays"), String) & "," & CType(row("VacationType"), String) & "," & CType(row("HourVacationForHoursWorked"), String) & "," & CType(row("DayVacationForDaysWorked"), String) & "," & CType(row("AllocReportFMA"), String) & "," & CType(row("CostingPath"), String))
+                    _writer.Write(QuoteCSVText(row("CompanyCode")) & "," & QuoteCSVText(row("CompName")) & "," & QuoteCSVText(row("CompanyAccountNumber")) & "," & QuoteCSVText(row("UserRef")) & "," & QuoteCSVText(row("ACBService")) & "," & QuoteCSVText(row("BankLanguage")) & "," & QuoteCSVText(row("BankClass")) & "," & QuoteCSVText(row("TaxCode")) & "," & QuoteCSVText(row("BatchNo")) & "," & QuoteCSVText(row("Test")) & "," & QuoteCSVText(row("PayMethod")) & "," & QuoteCSVText(row("BankCode")) & ",")
+                    _writer.WriteLine(QuoteCSVText(row("SickDaysInFirstMonths")) & "," & QuoteCSVText(row("SickFirstMonths")) & "," & QuoteCSVText(row("SickDaysInYearsCycle")) & "," & QuoteCSVText(row("SickYearsCycle")) & "," & QuoteCSVText(row("VacationDays")) & "," & QuoteCSVText(row("VacationType")) & "," & QuoteCSVText(row("HourVacationForHoursWorked")) & "," & QuoteCSVText(row("DayVacationForDaysWorked")) & "," & QuoteCSVText(row("AllocReportFMA")) & "," & QuoteCSVText(row("CostingPath")))
                 End If
             Next
 
@@ -212,7 +215,7 @@ Public Class ExportData
             For Each CoinRow As DataRow In dtable.Rows
                 If CType(CoinRow("LegacyId"), String).Trim.Length > 0 Then
                     'WorkGroup,Descr
-                    _writer.WriteLine(CType(CoinRow("LegacyId"), String) & "," & CType(CoinRow("Description"), String))
+                    _writer.WriteLine(QuoteCSVText(CoinRow("LegacyId")) & "," & QuoteCSVText(CoinRow("Description")))
                 End If
             Next
         End If
@@ -276,60 +279,62 @@ Public Class ExportData
             ' has that column left out, and later columns shift.
             For Each row In EmpTable.Rows
                 If CType(row("LegacyId"), String).Trim.Length > 0 Then
-                    _writer.Write(CType(row("LegacyId"), String) & "," & CType(row("Initials"), String) & "," & CType(row("Surname"), String) & _
-                        "," & CType(row("FirstName"), String) & "," & CType(row("Nickname"), String) & ",")
+                    ' A worker imported from XML has the LegacyId "Number|Company"; the Number
+                    ' column takes the number alone.
+                    _writer.Write(QuoteCSVText(CType(row("LegacyId"), String).Split("|"c)(0)) & "," & QuoteCSVText(row("Initials")) & "," & QuoteCSVText(row("Surname")) & _
+                        "," & QuoteCSVText(row("FirstName")) & "," & QuoteCSVText(row("Nickname")) & ",")
                     For Each re In JobTypeTable.Rows
                         If (CType(row("JobTypeId"), String) = CType(re("JobTypeId"), String)) Then
-                            _writer.Write(CType(re("JobTypeCode"), String) & ",")
+                            _writer.Write(QuoteCSVText(re("JobTypeCode")) & ",")
                         End If
                     Next
                     For Each rw In EmployeeGroupTable.Rows
                         If (CType(row("EmployeeGroupId"), String) = CType(rw("EmployeeGroupId"), String)) Then
-                            _writer.Write(CType(rw("Code"), String) & ",")
+                            _writer.Write(QuoteCSVText(rw("Code")) & ",")
                         End If
                     Next
                     For Each rt In CoinGroupTable.Rows
                         If (CType(row("CoinGroupId"), String) = CType(rt("CoinGroupId"), String)) Then
-                            _writer.Write(CType(rt("LegacyId"), String) & ",")
+                            _writer.Write(QuoteCSVText(rt("LegacyId")) & ",")
                         End If
                     Next
-                    _writer.Write(CType(row("CoinNumber"), String) & "," & CType(row("IdNumber"), String) & "," & CType(row("PassportNumber"), String) & "," & CType(row("TaxNumber"), String) & "," & CType(row("CCTrustNumber"), String) & "," & CType(row("DirectiveNumber"), String) & "," & CType(row("PhysicalAddress1"), String) & "," & CType(row("PhysicalAddress2"), String) & "," & CType(row("PhysicalAddress3"), String) & "," & CType(row("PhysicalAddress4"), String) & "," & CType(row("PhysicalAddressCode"), String) & "," & CType(row("BankBranch"), String) & "," & CType(row("BankAccountNumber"), String) & "," & CType(row("BankAccountName"), String) & "," & CType(row("BankAccountTypeId"), String) & ",")
-                    ' Every date column must hold a value, since a null cannot convert to Date.
-                    _writer.Write(ConvertDateToText(CType(row("BirthDate"), Date), "/") & "," & ConvertDateToText(CType(row("StartDate"), Date), "/") & "," & _
-                        ConvertDateToText(CType(row("Resignationdate"), Date), "/") & "," & ConvertDateToText(CType(row("TaxYearStartDate"), Date), "/") & "," & _
-                        CType(row("StartWage"), String) & "," & CType(row("CurrentWage"), String) & "," & CType(row("PeriodLength"), String) & "," & _
-                        CType(row("AnnualLeave"), String) & "," & CType(row("RoundCent"), String) & "," & CType(row("PAYERate"), String) & "," & _
-                        CType(row("NatureOfPerson"), String) & "," & CType(row("Annuity1"), String) & "," & CType(row("Annuity2"), String) & "," & _
-                        CType(row("Annuity3"), String) & "," & CType(row("Annuity4"), String) & "," & CType(row("Annuity5"), String) & "," & _
-                        CType(row("Notes"), String) & "," & CType(row("EnvelopeMessage"), String) & "," & ConvertDateToText(CType(row("TaxYearEndDate"), Date), "/") & "," & _
-                        CType(row("LeavePeriods"), String) & "," & CType(row("LeaveDays"), String) & "," & ConvertDateToText(CType(row("LastActiveDate"), Date), "/") & "," & _
-                        CType(row("LastBruto"), String) & "," & CType(row("LastEdit"), String) & "," & CType(row("LastDeduct"), String) & "," & _
-                        CType(row("LastNetto"), String) & "," & CType(row("TempCoinGroup"), String) & "," & CType(ConvertBoolToText(CType(row("IsActive"), _
+                    _writer.Write(QuoteCSVText(row("CoinNumber")) & "," & QuoteCSVText(row("IdNumber")) & "," & QuoteCSVText(row("PassportNumber")) & "," & QuoteCSVText(row("TaxNumber")) & "," & QuoteCSVText(row("CCTrustNumber")) & "," & QuoteCSVText(row("DirectiveNumber")) & "," & QuoteCSVText(row("PhysicalAddress1")) & "," & QuoteCSVText(row("PhysicalAddress2")) & "," & QuoteCSVText(row("PhysicalAddress3")) & "," & QuoteCSVText(row("PhysicalAddress4")) & "," & QuoteCSVText(row("PhysicalAddressCode")) & "," & QuoteCSVText(row("BankBranch")) & "," & QuoteCSVText(row("BankAccountNumber")) & "," & QuoteCSVText(row("BankAccountName")) & "," & QuoteCSVText(row("BankAccountTypeId")) & ",")
+                    ' An empty date column is written as an empty text.
+                    _writer.Write(ConvertDateToText(row("BirthDate"), "/") & "," & ConvertDateToText(row("StartDate"), "/") & "," & _
+                        ConvertDateToText(row("Resignationdate"), "/") & "," & ConvertDateToText(row("TaxYearStartDate"), "/") & "," & _
+                        QuoteCSVText(row("StartWage")) & "," & QuoteCSVText(row("CurrentWage")) & "," & QuoteCSVText(row("PeriodLength")) & "," & _
+                        QuoteCSVText(row("AnnualLeave")) & "," & QuoteCSVText(row("RoundCent")) & "," & QuoteCSVText(row("PAYERate")) & "," & _
+                        QuoteCSVText(row("NatureOfPerson")) & "," & QuoteCSVText(row("Annuity1")) & "," & QuoteCSVText(row("Annuity2")) & "," & _
+                        QuoteCSVText(row("Annuity3")) & "," & QuoteCSVText(row("Annuity4")) & "," & QuoteCSVText(row("Annuity5")) & "," & _
+                        QuoteCSVText(row("Notes")) & "," & QuoteCSVText(row("EnvelopeMessage")) & "," & ConvertDateToText(row("TaxYearEndDate"), "/") & "," & _
+                        QuoteCSVText(row("LeavePeriods")) & "," & QuoteCSVText(row("LeaveDays")) & "," & ConvertDateToText(row("LastActiveDate"), "/") & "," & _
+                        QuoteCSVText(row("LastBruto")) & "," & QuoteCSVText(row("LastEdit")) & "," & QuoteCSVText(row("LastDeduct")) & "," & _
+                        QuoteCSVText(row("LastNetto")) & "," & QuoteCSVText(row("TempCoinGroup")) & "," & CType(ConvertBoolToText(CType(row("IsActive"), _
                         Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("RoundOff"), Boolean)), String) & "," & CType(ConvertBoolToText( _
                         CType(row("DeductPAYE"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("DeductUnion"), Boolean)), String) & "," & _
                         CType(ConvertBoolToText(CType(row("DeductUIF"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("Benefits"), Boolean)), _
                         String) & "," & CType(ConvertBoolToText(CType(row("IsTemporaryWorker"), Boolean)), String) & "," & CType(ConvertBoolToText( _
                         CType(row("OverDeduct"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("IsContractor"), Boolean)), String) & "," & _
-                        CType(ConvertNumberToGender(CType(row("Gender"), Integer)), String) & "," & CType(row("PaymentMethod"), String) & "," & _
-                        CType(row("OvertimeOn"), String) & "," & CType(ConvertBoolToText(CType(row("NewEmployee"), Boolean)), String) & "," & _
+                        CType(ConvertNumberToGender(CType(row("Gender"), Integer)), String) & "," & QuoteCSVText(row("PaymentMethod")) & "," & _
+                        QuoteCSVText(row("OvertimeOn")) & "," & CType(ConvertBoolToText(CType(row("NewEmployee"), Boolean)), String) & "," & _
                         CType(ConvertBoolToText(CType(row("OldActive"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("Selected"), Boolean)), _
-                        String) & "," & CType(row("Photo"), String) & "," & CType(row("Payslip"), String) & "," & CType(ConvertBoolToText(CType(row( _
+                        String) & "," & QuoteCSVText(row("Photo")) & "," & QuoteCSVText(row("Payslip")) & "," & CType(ConvertBoolToText(CType(row( _
                         "IsLabourBroker"), Boolean)), String) & ",")
 
                     For Each re In farmTable.Rows
                         If (CType(row("FarmId"), String) = CType(re("FarmId"), String)) Then
-                            _writer.Write(CType(re("LegacyId"), String) & ",")
+                            _writer.Write(QuoteCSVText(re("LegacyId")) & ",")
                         End If
                     Next
-                    _writer.Write(CType(row("Status"), String) & "," & CType(row("UIFReason"), String) & "," & CType(row("VacationType"), String) & ",")
-                    ' The worker's line ends only here, when a language matches, and it ends with
-                    ' a trailing comma. Without a match, the next worker continues on the same
-                    ' line.
+                    _writer.Write(QuoteCSVText(row("Status")) & "," & QuoteCSVText(row("UIFReason")) & "," & QuoteCSVText(row("VacationType")) & ",")
+                    ' The worker's line ends here, after the language and a trailing comma, also
+                    ' when no language matches.
                     For Each rr In LanguageTable.Rows
                         If (CType(row("LanguageId"), String) = CType(rr("LanguageId"), String)) Then
-                            _writer.WriteLine(CType(rr("Description"), String) & ",")
+                            _writer.Write(QuoteCSVText(rr("Description")) & ",")
                         End If
                     Next
+                    _writer.WriteLine()
                 End If
             Next
         End If
@@ -350,7 +355,7 @@ Public Class ExportData
 
         If Not dTable Is Nothing AndAlso dTable.Rows.Count > 0 Then
             _writer.WriteLine("[PayScreenFields]")
-            _writer.WriteLine("Number,Tipe,Descr,Editable,NegBal,PrintWage,PrintNot0,ClearPEnd,ClearYEnd,FormatHour,Decimals,Factor,PercTaxable,CalcSick,InclBenefits,FColor,BColor,SColor,CalcLeavePeriods,Changed,FullHours,Formula,CalcUIF")
+            _writer.WriteLine("Number,Tipe,Descr,Editable,NegBal,PrintWage,PrintNot0,ClearPEnd,ClearYEnd,FormatHour,Decimals,Factor,PercTaxable,CalcSick,InclBenefits,FColor,BColor,SColor,CalcLeavePeriods,Changed,FullHours,Formula,CalcUIF,Equity")
             'TableID,Description
             For Each PayFieldRow As DataRow In dTable.Rows
                 ' Type and the three colour values pass through CInt, so a fractional value is
@@ -358,14 +363,14 @@ Public Class ExportData
                 If CType(PayFieldRow("LegacyId"), String).Trim.Length > 0 Then
 
                     ' Line feeds and carriage returns are stripped so a multi-line formula stays
-                    ' on one CSV line. Commas inside the formula are written as they are.
+                    ' on one CSV line. A formula holding a comma is quoted.
                     FormulaString = CType(PayFieldRow("Formula"), String).Replace(Chr(10), "")
                     FormulaString = FormulaString.Replace(Chr(13), "")
 
                     If Convert.ToBoolean(InStr(FormulaString, "IF A025 >= B004 THEN B = 1 ENDIF")) = True Then Application.DoEvents()
 
-                    '0 Payfield,1 ='Number,2 ='Tipe,3 ='Descr,4 ='Editable,5 ='NegBal,6 ='PrintWage,7 ='PrintNot0,8 ='ClearPEnd,9 ='ClearYEnd,10 ='FormatHour,11 ='Decimals,12 ='Factor,13 ='PercTaxable,14 ='CalcSick,15 ='InclBenefits,16 ='FColor,17 ='BColor,18 ='SColor,19 ='CalcLeavePeriods,20 ='Changed,21 ='FullHours,22 ='Formula,23 ='CalcUIF
-                    _writer.WriteLine(CType(PayFieldRow("LegacyId"), String) & "," & CType(CInt(PayFieldRow("Type")), String) & "," & CType(PayFieldRow("Description"), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Editable"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("NegativeBalance"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("PrintWage"), Boolean)), String) & "," & CType(PayFieldRow("PrintNotZero"), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("ClearPeriodEnd"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("ClearYearEnd"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("FormatHour"), Boolean)), String) & "," & CType(PayFieldRow("Decimals"), String) & "," & CType(PayFieldRow("Factor"), String) & "," & CType(PayFieldRow("PercentageTaxable"), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateSick"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("IncludeBenefits"), Boolean)), String) & "," & CType(CInt(PayFieldRow("ForeColor")), String) & "," & CType(CInt(PayFieldRow("BackColor")), String) & "," & CType(CInt(PayFieldRow("SColor")), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateLeavePeriods"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Changed"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("FullHours"), Boolean)), String) & "," & CType(FormulaString, String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateUIF"), Boolean)), String))
+                    '0 Payfield,1 ='Number,2 ='Tipe,3 ='Descr,4 ='Editable,5 ='NegBal,6 ='PrintWage,7 ='PrintNot0,8 ='ClearPEnd,9 ='ClearYEnd,10 ='FormatHour,11 ='Decimals,12 ='Factor,13 ='PercTaxable,14 ='CalcSick,15 ='InclBenefits,16 ='FColor,17 ='BColor,18 ='SColor,19 ='CalcLeavePeriods,20 ='Changed,21 ='FullHours,22 ='Formula,23 ='CalcUIF,24 ='Equity
+                    _writer.WriteLine(QuoteCSVText(PayFieldRow("LegacyId")) & "," & CType(CInt(PayFieldRow("Type")), String) & "," & QuoteCSVText(PayFieldRow("Description")) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Editable"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("NegativeBalance"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("PrintWage"), Boolean)), String) & "," & QuoteCSVText(PayFieldRow("PrintNotZero")) & "," & CType(ConvertBoolToText(CType(PayFieldRow("ClearPeriodEnd"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("ClearYearEnd"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("FormatHour"), Boolean)), String) & "," & QuoteCSVText(PayFieldRow("Decimals")) & "," & QuoteCSVText(PayFieldRow("Factor")) & "," & QuoteCSVText(PayFieldRow("PercentageTaxable")) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateSick"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("IncludeBenefits"), Boolean)), String) & "," & CType(CInt(PayFieldRow("ForeColor")), String) & "," & CType(CInt(PayFieldRow("BackColor")), String) & "," & CType(CInt(PayFieldRow("SColor")), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateLeavePeriods"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Changed"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("FullHours"), Boolean)), String) & "," & QuoteCSVText(FormulaString) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateUIF"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Equity"), Boolean)), String))
 
                 End If
             Next
@@ -388,7 +393,7 @@ Public Class ExportData
             For Each langRow As DataRow In dTable.Rows
                 If CType(langRow("LegacyId"), String).Trim.Length > 0 Then
                     ' Only the Description is written. LegacyId serves just as the filter.
-                    _writer.WriteLine(CType(langRow("Description"), String))
+                    _writer.WriteLine(QuoteCSVText(langRow("Description")))
                 End If
             Next
         End If
@@ -411,8 +416,8 @@ Public Class ExportData
                 If CType(setRow("LegacyId"), String).Trim.Length > 0 Then
                     ' Each line holds LegacyId, SettingName and SettingValue, which is three
                     ' values under the two-name column line.
-                    _writer.WriteLine(CType(setRow("LegacyId"), String) & "," & CType( _
-                        setRow("SettingName"), String) & "," & CType(setRow("SettingValue"), String))
+                    _writer.WriteLine(QuoteCSVText(setRow("LegacyId")) & "," & QuoteCSVText( _
+                        setRow("SettingName")) & "," & QuoteCSVText(setRow("SettingValue")))
                 End If
             Next
         End If
@@ -488,8 +493,8 @@ Public Class ExportData
     Private Function OpenConnection() As Boolean
 
         ' Tries the same connection up to four times, letting the message queue run before each
-        ' try. Only after the fourth failure does it show the message and return False. Each try
-        ' replaces Connection with a new object.
+        ' try. Only after the fourth failure does it show that failure's message and return False.
+        ' Each try replaces Connection with a new object.
         Try
 
             Application.DoEvents()
@@ -524,7 +529,7 @@ Public Class ExportData
 
                     Catch Except211 As Exception
 
-                        MsgBox.ErrorOK("Connection", "There is another connection to the database open.")
+                        MsgBox.ErrorOK("Connection", Except211.Message)
 
                         Return False
 
@@ -549,33 +554,35 @@ Public Class ExportData
             Return False
         End If
 
-        ' A DLS1 source is always written as XML, and a master file source follows the chosen
-        ' format. Any other source or format writes nothing but still returns True.
-        Select Case ApplicationManager.Source
+        Try
+            ' A DLS1 source is always written as XML, and a master file source follows the chosen
+            ' format. Any other source or format writes nothing but still returns True.
+            Select Case ApplicationManager.Source
 
-            Case ApplicationManager.ApplicationSource.DLS1
+                Case ApplicationManager.ApplicationSource.DLS1
 
-                WriteDLS1ToXML(syncForm)
+                    WriteDLS1ToXML(syncForm)
 
-            Case ApplicationManager.ApplicationSource.Master
+                Case ApplicationManager.ApplicationSource.Master
 
-                'What format is needed
-                Select Case ApplicationManager.Format
+                    'What format is needed
+                    Select Case ApplicationManager.Format
 
-                    Case ApplicationManager.FileFormat.CSVFormat
+                        Case ApplicationManager.FileFormat.CSVFormat
 
-                        WriteMasterToCSV(syncForm)
+                            WriteMasterToCSV(syncForm)
 
-                    Case ApplicationManager.FileFormat.XMLFormat
+                        Case ApplicationManager.FileFormat.XMLFormat
 
-                        WriteMasterToXML(syncForm)
+                            WriteMasterToXML(syncForm)
 
-                End Select
+                    End Select
 
-        End Select
-
-        'Close The Connection
-        Connection.Close()
+            End Select
+        Finally
+            'Close The Connection, also after a failed export
+            Connection.Close()
+        End Try
         Return True
 
     End Function

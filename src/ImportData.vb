@@ -195,8 +195,8 @@ Public Class ImportData
 
         ' Read the lines till the end of the file
         Do While fileLine <> String.Empty
-            ' Every line reached here must be one of the headers below. For any other line,
-            ' nothing reads further and the loop repeats on the same line.
+            ' Every line reached here should be one of the headers below. Any other line is
+            ' passed over.
             Select Case fileLine
                 Case "[CoinGroups]"
                     If blnCoinGroups = True Then
@@ -204,15 +204,13 @@ Public Class ImportData
                         blnCoinGroups = False
                     End If
                     strName = fileLine
-                    ' The line after a section header is a column header and is not used. The
-                    ' first data line is indexed before any end check, so each section needs at
-                    ' least one non-empty line after its header.
+                    ' The line after a section header is a column header and is not used.
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
                     ' A section ends at a line that starts with "[" or ends with "]", and that
                     ' header is then matched by the outer Select. A blank line or end of file also
                     ' ends the section, and then the outer loop ends too.
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddCoinGroupRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -225,7 +223,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddCompanyRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -239,7 +237,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkersRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -253,7 +251,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkerGroupsRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -267,7 +265,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkerPayFieldRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -281,7 +279,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddJobDescriptionRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -295,7 +293,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddPayScreenFieldsRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -309,7 +307,7 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddLanguageRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
@@ -320,11 +318,14 @@ Public Class ImportData
                     strName = fileLine
                     strHeader = PDetailsReader.ReadLine()
                     fileLine = PDetailsReader.ReadLine()
-                    Do Until fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
+                    Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddSettingRecord(fileLine, syncForm)
                         fileLine = PDetailsReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
+
+                Case Else
+                    fileLine = PDetailsReader.ReadLine()
 
             End Select
 
@@ -342,15 +343,14 @@ Public Class ImportData
     ''' <summary>
     ''' Inserts or updates one CSV coin group line. A match in the list is reused, and MarkOld makes
     ''' ApplyChanges update it instead of inserting. The match is removed and re-added so the list
-    ''' keeps one entry per key, holding the saved object. Split does no quote handling, so a comma
-    ''' inside a value shifts every later column. A line with too few columns throws and is only
-    ''' logged; earlier lines stay written.
+    ''' keeps one entry per key, holding the saved object. A quoted value may hold commas. A line with
+    ''' too few columns throws and is only logged; earlier lines stay written.
     ''' </summary>
     Private Sub AddCoinGroupRecord(ByVal line As String, ByRef FormRef As Form)
         Dim cgroup As New Wages.CoinGroups(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim Wagescg As Wages.CoinGroups = _wagesCoingroups.Find(AddressOf GetWagesCoinGroup)
@@ -385,7 +385,7 @@ Public Class ImportData
         Dim company As New Wages.Company(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim Wagescomp As Wages.Company = _wagesCompanies.Find(AddressOf GetWagesCompany)
@@ -462,7 +462,7 @@ Public Class ImportData
         Dim worker As New Wages.Workers(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim Wageswrk As Wages.Workers = _wagesEmployees.Find(AddressOf GetWagesEmployee)
@@ -560,13 +560,13 @@ Public Class ImportData
         Dim wrkergroup As New Wages.WorkerGroups(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim Wageswg As Wages.WorkerGroups = _wagesEmployeegroups.Find(AddressOf GetWagesEmployeeGroup)
                 If Not Wageswg Is Nothing Then
                     wrkergroup = Wageswg
-                    _wagesWorkergroups.Remove(Wageswg)
+                    _wagesEmployeegroups.Remove(Wageswg)
                     wrkergroup.MarkOld()
                 End If
 
@@ -575,7 +575,7 @@ Public Class ImportData
 
                 Application.DoEvents()
                 wrkergroup.ApplyChanges()
-                _wagesWorkergroups.Add(wrkergroup)
+                _wagesEmployeegroups.Add(wrkergroup)
                 _legacyId = String.Empty
             End If
         Catch ex As Exception
@@ -587,7 +587,7 @@ Public Class ImportData
         Dim empyfield As New Wages.WorkerPayFields(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 ' Composite key "WorkerNumber,FieldNumber", for example "12,7".
                 ' GetWagesEmpPayField splits it back on the comma and compares both parts as
@@ -620,7 +620,7 @@ Public Class ImportData
         Dim jdesc As New Wages.JobDescriptions(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim wagesJbtype As Wages.JobDescriptions = _wagesJobtypes.Find(AddressOf GetWagesJobType)
@@ -650,7 +650,7 @@ Public Class ImportData
         Dim field As New Wages.PayScreenFields(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim wagesField As Wages.PayScreenFields = _wagesPayfields.Find(AddressOf GetWagesPayField)
@@ -699,7 +699,7 @@ Public Class ImportData
         Dim langu As New Wages.Language(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim wagesLang As Wages.Language = _wagesLanguages.Find(AddressOf GetWagesLanguage)
@@ -729,7 +729,7 @@ Public Class ImportData
         Dim setting As New Wages.Settings(DDApplication.Manager.MasterEngine)
         Dim words As String()
         Try
-            words = Split(line, ",")
+            words = SplitCSVLine(line)
             If words IsNot Nothing AndAlso words.Length > 0 Then
                 _legacyId = words(0)
                 Dim wagesSettings As Wages.Settings = _wagesSettings.Find(AddressOf GetWagesSettings)
@@ -757,104 +757,114 @@ Public Class ImportData
 #Region "XML"
     Public Sub ImportXML(ByRef syncForm As Form)
         If System.IO.File.Exists(WorkingFilename) = False Then Exit Sub
+        ' An import that an earlier one in this session stopped starts afresh.
+        _CloseForm = False
         ' Everything the XML import writes runs inside one transaction on MasterEngine. It is
         ' committed only at the end, and only when no record has set _CloseForm.
         DDApplication.Manager.MasterEngine.TransactionBegin()
 
-        InitializeXMLDocument()
-        PopulateCollections()
+        ' A failure that leaves a record method closes the connection, which rolls back what the
+        ' import wrote, and is passed on.
+        Try
+            InitializeXMLDocument()
+            PopulateCollections()
 
-        DDApplication.Manager.CurrentUser.GetRecord("GetUser", CommandType.StoredProcedure, New DBParameter() {New DBParameter("@Username", DbType.String, DDApplication.Manager.CurrentUser.Username, 50, False, ParameterDirection.Input)})
+            DDApplication.Manager.CurrentUser.GetRecord("GetUser", CommandType.StoredProcedure, New DBParameter() {New DBParameter("@Username", DbType.String, DDApplication.Manager.CurrentUser.Username, 50, False, ParameterDirection.Input)})
 
-        ' _document.LastChild is the root element when nothing follows it in the file. Sections
-        ' are handled in document order. Workers must therefore come after Company, CoinGroups,
-        ' Language, JobDescriptions and WorkerGroups, because a worker whose references are not
-        ' yet imported is skipped. Element names are compared exactly as written, and unknown
-        ' elements are ignored.
-        For Each node As Xml.XmlNode In _document.LastChild.ChildNodes
-            Select Case node.Name.Trim
-                Case "CoinGroups"
-                    ' Checked before each section element. A cancelled or failed record therefore
-                    ' stops the import at the next element instead of writing further rows after
-                    ' the rollback.
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    ' syncForm must hold a Label named "lblName" directly in its Controls
-                    ' collection. Controls(key) does not search nested containers, and a missing
-                    ' label makes .Text throw.
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Coin Groups . . . ."
-                    AddCoinGroupRecord(node, syncForm)
-                Case "Company"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Company . . . ."
-                    Dim companyID As String = String.Empty
-                    ' companyID is filled by AddCompanyRecord and read by AddFarmRecord, so these
-                    ' two calls must stay in this order.
-                    AddCompanyRecord(node, companyID, syncForm)
-                    AddFarmRecord(node, companyID, syncForm)
-                Case "JobDescriptions"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Job Descriptions . . . ."
-                    AddJobDescriptionRecord(node, syncForm)
-                Case "Language"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Language . . . ."
-                    AddLanguageRecord(node, syncForm)
-                Case "PayScreenFields"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "PayScreen Fields . . . ."
-                    AddPayScreenFieldsRecord(node, syncForm)
-                Case "WorkerGroups"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Worker Groups . . . ."
-                    AddWorkerGroupsRecord(node, syncForm)
-                Case "Workers"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Workers . . . ."
-                    AddWorkersRecord(node, syncForm)
-                Case "WorkerPayFields"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Worker Pay Fields . . . ."
-                    AddWorkerPayFieldRecord(node, syncForm)
-                Case "Settings"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "Settings . . . ."
-                    AddSettingsRecord(node, syncForm)
-                Case "PayPeriod"
-                    If _CloseForm = True Then
-                        DDApplication.Manager.MasterEngine.ConnectionClose()
-                        Exit Sub
-                    End If
-                    DirectCast(syncForm.Controls("lblName"), Label).Text = "PayPeriod . . . ."
-                    AddPayPeriodRecord(node, syncForm)
-            End Select
-        Next
+            ' _document.LastChild is the root element when nothing follows it in the file. Sections
+            ' are handled in document order. Workers must therefore come after Company, CoinGroups,
+            ' Language, JobDescriptions and WorkerGroups, because a worker whose references are not
+            ' yet imported is skipped. Element names are compared exactly as written, and unknown
+            ' elements are ignored.
+            For Each node As Xml.XmlNode In _document.LastChild.ChildNodes
+                Select Case node.Name.Trim
+                    Case "CoinGroups"
+                        ' Checked before each section element. A cancelled or failed record therefore
+                        ' stops the import at the next element instead of writing further rows after
+                        ' the rollback.
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        ' syncForm must hold a Label named "lblName" directly in its Controls
+                        ' collection. Controls(key) does not search nested containers, and a missing
+                        ' label makes .Text throw.
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Coin Groups . . . ."
+                        AddCoinGroupRecord(node, syncForm)
+                    Case "Company"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Company . . . ."
+                        Dim companyID As String = String.Empty
+                        ' companyID is filled by AddCompanyRecord and read by AddFarmRecord, so these
+                        ' two calls must stay in this order.
+                        AddCompanyRecord(node, companyID, syncForm)
+                        ' A company that rolled the import back gets no farm.
+                        If _CloseForm = False Then AddFarmRecord(node, companyID, syncForm)
+                    Case "JobDescriptions"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Job Descriptions . . . ."
+                        AddJobDescriptionRecord(node, syncForm)
+                    Case "Language"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Language . . . ."
+                        AddLanguageRecord(node, syncForm)
+                    Case "PayScreenFields"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "PayScreen Fields . . . ."
+                        AddPayScreenFieldsRecord(node, syncForm)
+                    Case "WorkerGroups"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Worker Groups . . . ."
+                        AddWorkerGroupsRecord(node, syncForm)
+                    Case "Workers"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Workers . . . ."
+                        AddWorkersRecord(node, syncForm)
+                    Case "WorkerPayFields"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Worker Pay Fields . . . ."
+                        AddWorkerPayFieldRecord(node, syncForm)
+                    Case "Settings"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "Settings . . . ."
+                        AddSettingsRecord(node, syncForm)
+                    Case "PayPeriod"
+                        If _CloseForm = True Then
+                            DDApplication.Manager.MasterEngine.ConnectionClose()
+                            Exit Sub
+                        End If
+                        DirectCast(syncForm.Controls("lblName"), Label).Text = "PayPeriod . . . ."
+                        AddPayPeriodRecord(node, syncForm)
+                End Select
+            Next
+        Catch
+            DDApplication.Manager.MasterEngine.ConnectionClose()
+            Throw
+        End Try
         ' When _CloseForm is set, the record method that set it has already called
         ' TransactionRollback, except on the duplicate setting path, which only sets the flag. In
         ' either case nothing is committed here.
@@ -874,8 +884,9 @@ Public Class ImportData
     Private Sub AddCoinGroupRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _coingroup As New CoinGroup(DDApplication.Manager.MasterEngine)
         ' node("CoinGroup") returns Nothing when the element is absent, and .InnerText then
-        ' throws. This line is outside the Try, so that exception goes to ImportXML's caller. The
-        ' same holds for the key line at the top of each XML record method.
+        ' throws. This line is outside the Try, so that exception goes to ImportXML, which rolls
+        ' the import back and passes it on. The same holds for the key line at the top of each XML
+        ' record method.
         _legacyId = node("CoinGroup").InnerText.ToString.Trim
         Try
             Dim _item As CoinGroup = _coingroups.Find(AddressOf GetCoinGroup)
@@ -903,7 +914,6 @@ Public Class ImportData
                 _coingroup.ApplyChanges()
                 _coingroups.Add(_coingroup)
             End If
-            _coingroups.Add(_coingroup)
             _legacyId = String.Empty
         Catch ex As Exception
             ErrorHandling.ErrorHandler.Handle(ex)
@@ -1166,7 +1176,7 @@ Public Class ImportData
 
     ''' <summary>
     ''' Pay fields are keyed by number. Elements with an empty Descr are skipped, and a field that
-    ''' fails validation is dropped without a message.
+    ''' fails validation is not saved, without a message; an existing one stays in the list.
     ''' </summary>
     Private Sub AddPayScreenFieldsRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _payfield As New PayField(DDApplication.Manager.MasterEngine)
@@ -1210,8 +1220,12 @@ Public Class ImportData
                 If _payfield.IsValid Then
                     _payfield.ApplyChanges()
                     _payfields.Add(_payfield)
+                ElseIf Not _item Is Nothing Then
+                    _payfields.Add(_item)
                 End If
                 _legacyId = String.Empty
+            ElseIf Not _item Is Nothing Then
+                _payfields.Add(_item)
             End If
         Catch ex As Exception
             ErrorHandling.ErrorHandler.Handle(ex)
@@ -1515,7 +1529,7 @@ Public Class ImportData
             _employee.Notes = node("Notes").InnerText.ToString.Trim
             _employee.EnvelopeMessage = node("EnvelopeMessage").InnerText.ToString.Trim
 
-            If node("TaxYearEndDate").Value IsNot Nothing Then
+            If node("TaxYearEndDate") IsNot Nothing Then
                 _employee.TaxYearEndDate = ConvertTextToDate(node("TaxYearEndDate").InnerText.ToString.Trim, "-")
             End If
 
@@ -1737,12 +1751,15 @@ Public Class ImportData
                 _settings.Add(_setting)
             Else
                 Dim err As String = "eeerrrr"
+                ' An existing setting that needs no save stays in the list.
+                If Not _item Is Nothing Then _settings.Add(_item)
             End If
 
             _legacyId = String.Empty
         Catch ex As Exception
+            ErrorHandling.ErrorHandler.Handle(ex)
             ' Only this database message, the one for a duplicate key, stops the import, by
-            ' setting _CloseForm; no rollback is issued here. Any other exception is swallowed and
+            ' setting _CloseForm; no rollback is issued here. Any other exception is logged and
             ' the next element is processed. The match is on exact text, so any other wording of
             ' the message does not match.
             If ex.Message = "The changes you requested to the table were not successful because they would create duplicate values in the index, primary key, or relationship.  Change the data in the field or fields that contain duplicate data, remove the index, or redefine the index to permit duplicate entries and try again." Then
@@ -1753,12 +1770,12 @@ Public Class ImportData
     End Sub
 
     ''' <summary>
-    ''' The description takes the EndDate text, and both dates are parsed with "-" separators. A
-    ''' period that is not savable is skipped.
+    ''' The description takes the EndDate text, which is also the key, and both dates are parsed
+    ''' with "-" separators. A period that is not savable is skipped.
     ''' </summary>
     Private Sub AddPayPeriodRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim PayPer As New PayPeriod(DDApplication.Manager.MasterEngine)
-        _legacyId = node("StartDate").InnerText.ToString.Trim & "|" & node("EndDate").InnerText.ToString.Trim
+        _legacyId = node("EndDate").InnerText.ToString.Trim
         Try
             Dim _item As PayPeriod = _payPeriod.Find(AddressOf GetPayPeriod)
             If Not _item Is Nothing Then
@@ -1877,8 +1894,8 @@ Public Class ImportData
 
     Private Shared _LegacyDbId As String
     ''' <summary>
-    ''' Shared, so every ImportData instance sees the same value. Nothing in this class sets it back
-    ''' to False.
+    ''' Shared, so every ImportData instance sees the same value. ImportXML sets it back to False
+    ''' when it starts.
     ''' </summary>
     Private Shared _CloseForm As Boolean = False
     Private Shared _settingName As String

@@ -63,6 +63,24 @@ Friend Module Job
         End Using
     End Function
 
+    ''' <summary>
+    ''' Answers the next dialog or message box that the job shows with the given result, as a person
+    ''' would.
+    ''' </summary>
+    Friend Sub Answer(ByVal result As DialogResult)
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each form As Form In Application.OpenForms
+                                       If form.Modal Then
+                                           timer.Dispose()
+                                           form.DialogResult = result
+                                           Return
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
     Private Class Starter
         Inherits ApplicationManager
         Public Form As frmSync

@@ -37,25 +37,30 @@ Public Class JobTests
             "INSERT INTO tblCompany (CompanyId, Description, PAYERefNumber) VALUES ('k1', 'Acme Holdings', '7000000001')",
             "INSERT INTO tblFarm (FarmId, CompanyId, Description, LegacyId, BalanceYearEndDate) VALUES ('f1', 'k1', 'Acme Farm', '3', '2024-02-28')",
             "INSERT INTO tblLanguage (LanguageId, Description, LegacyId) VALUES ('l1', 'English', 'English')",
-            "INSERT INTO tblEmployee (EmployeeId, LegacyId, Surname, CoinGroupId, FarmId, LanguageId) VALUES ('e1', '12', 'Dlamini', 'c1', 'f1', 'l1')")
+            "INSERT INTO tblJobType (JobTypeId, JobTypeCode) VALUES ('j1', '07')",
+            "INSERT INTO tblEmployeeGroup (EmployeeGroupId, Code) VALUES ('g1', 'G1')",
+            "INSERT INTO tblEmployee (EmployeeId, LegacyId, Surname, CoinGroupId, FarmId, LanguageId, JobTypeId, EmployeeGroupId, ResignationDate) VALUES ('e1', '12', 'Dlamini', 'c1', 'f1', 'l1', 'j1', 'g1', NULL)",
+            "INSERT INTO tblEmployee (EmployeeId, LegacyId, Surname, CoinGroupId, FarmId) VALUES ('e2', '13', 'Nkosi', 'c1', 'f1')")
     End Function
 
     <Fact>
     Public Sub J3_ExportsMasterDatabaseToCsv()
         Dim folder As String = NewFolder()
         Dim db As String = MasterWithRows(folder)
-        Dim output As String = Path.Combine(folder, "out.csv")
+        Environment.CurrentDirectory = folder
 
-        Run(output, db, "pw", "0", "1", "1")
+        Run("out.csv", db, "pw", "0", "1", "1")
 
-        Dim lines() As String = File.ReadAllLines(output)
+        Dim lines() As String = File.ReadAllLines(Path.Combine(folder, "out.csv"))
         Assert.Equal("A,Alpha", lines(Array.IndexOf(lines, "[CoinGroups]") + 2))
         Dim farm() As String = lines(Array.IndexOf(lines, "[Company]") + 2).Split(","c)
         Assert.Equal({"3", "Acme Holdings", "Acme Farm", "7000000001"}, farm.Take(4).ToArray)
         Assert.Equal("2024/2/28", farm(20))
         Dim worker() As String = lines(Array.IndexOf(lines, "[Workers]") + 2).Split(","c)
         Assert.Equal({"12", "", "Dlamini"}, worker.Take(3).ToArray)
+        Assert.Equal("", worker(25))
         Assert.Contains("English", worker)
+        Assert.StartsWith("13,,Nkosi,", lines(Array.IndexOf(lines, "[Workers]") + 3))
     End Sub
 
     <Fact>
@@ -80,11 +85,13 @@ Public Class JobTests
         Dim db As String = MakeDatabase(Path.Combine(folder, "master.mdb"), "master")
 
         Run(DataFile("dls.xml"), db, "pw", "1", "0", "1")
+        Run(DataFile("dls.xml"), db, "pw", "1", "0", "1")
 
-        Dim employee As DataRow = Query(db, "SELECT * FROM tblEmployee").Rows(0)
+        Dim employee As DataRow = Assert.Single(Query(db, "SELECT * FROM tblEmployee").Rows.Cast(Of DataRow))
         Assert.Equal("Dlamini", employee("Surname"))
         Assert.Equal("12|3", employee("LegacyId"))
         Assert.Equal("1234567890128", employee("IdNumber"))
+        Assert.Equal(New Date(2025, 2, 28), CDate(employee("TaxYearEndDate")))
         Dim farm As DataRow = Query(db, "SELECT * FROM tblFarm WHERE FarmId = '" & CStr(employee("FarmId")) & "'").Rows(0)
         Assert.Equal("Acme Farm", farm("Description"))
         Assert.Equal(1.25, CDbl(farm("DayVacPerPeriod")), 3)

@@ -55,17 +55,63 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub CsvImport_SavesTheGoodLinesOfASectionWhenOneIsShort()
+    Public Sub CsvImport_SavesTheGoodLinesOfASectionWhenOneIsShortAndPassesOverAnUnknownSection()
         Dim folder As String = NewFolder()
         Dim db As String = MakeDatabase(Path.Combine(folder, "wages.mdb"), "wages")
         Dim input As String = Path.Combine(folder, "in.csv")
-        File.WriteAllLines(input, {"[CoinGroups]", "CoinGroup,Descr", "A,Alpha", "B", "C,Gamma", "[Language]", "Description", "English"})
+        File.WriteAllLines(input, {"[CoinGroups]", "CoinGroup,Descr", "A,Alpha", "B", "C,Gamma", "[Unknown]", "x,y", "[Language]", "Description", "English"})
 
         Run(input, db, "pw", "0", "0", "0")
 
         Dim groups As DataTable = Query(db, "SELECT CoinGroup FROM CoinGroups ORDER BY CoinGroup")
         Assert.Equal({"A", "C"}, groups.Rows.Cast(Of DataRow).Select(Function(row) CStr(row(0))).ToArray)
         Assert.Equal(1, Query(db, "SELECT * FROM [Language]").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub XmlImport_RolledBackByAnInvalidCompanySavesNoFarmAndTheNextImportRuns()
+        Dim folder As String = NewFolder()
+        Dim db As String = MakeDatabase(Path.Combine(folder, "master.mdb"), "master")
+        Dim input As String = Path.Combine(folder, "dls.xml")
+        File.WriteAllText(input, File.ReadAllText(DataFile("dls.xml")).Replace("<UIFRefNr>U12345678</UIFRefNr>", "<UIFRefNr>" & New String("9"c, 21) & "</UIFRefNr>"))
+
+        Answer(DialogResult.OK)
+        Run(input, db, "pw", "1", "0", "1")
+        Assert.Equal(0, Query(db, "SELECT * FROM tblFarm").Rows.Count + Query(db, "SELECT * FROM tblSetting").Rows.Count)
+
+        Run(DataFile("dls.xml"), db, "pw", "1", "0", "1")
+        Assert.Equal("Dlamini", Query(db, "SELECT Surname FROM tblEmployee").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub XmlImport_MissingAKeyElementRollsBackAndReleasesTheDatabase()
+        Dim folder As String = NewFolder()
+        Dim db As String = MakeDatabase(Path.Combine(folder, "master.mdb"), "master")
+        Dim input As String = Path.Combine(folder, "dls.xml")
+        File.WriteAllText(input, Text.RegularExpressions.Regex.Replace(File.ReadAllText(DataFile("dls.xml")), "<CoinGroups>\s*<CoinGroup>A</CoinGroup>", "<CoinGroups>"))
+
+        Assert.ThrowsAny(Of NullReferenceException)(Sub() Run(input, db, "pw", "1", "0", "1"))
+
+        Assert.Equal(0, Query(db, "SELECT * FROM tblSetting").Rows.Count)
+        Execute(db, "DELETE FROM tblDistrict")
+    End Sub
+
+    <Fact>
+    Public Sub CsvRoundTrip_OfAnXmlImportKeepsTheWorkerThePayFieldAndTheCommasInValues()
+        Dim folder As String = NewFolder()
+        Dim master As String = MakeDatabase(Path.Combine(folder, "master.mdb"), "master")
+        Dim wages As String = MakeDatabase(Path.Combine(folder, "wages.mdb"), "wages")
+        Dim input As String = Path.Combine(folder, "dls.xml")
+        Dim csv As String = Path.Combine(folder, "master.csv")
+        File.WriteAllText(input, File.ReadAllText(DataFile("dls.xml")).Replace("<Addr1>Farm Road</Addr1>", "<Addr1>Farm Road, ""Plot"" 4</Addr1>"))
+
+        Run(input, master, "pw", "1", "0", "1")
+        Run(csv, master, "pw", "0", "1", "1")
+        Run(csv, wages, "pw", "0", "0", "0")
+
+        Dim worker As DataRow = Query(wages, "SELECT * FROM Workers").Rows(0)
+        Assert.Equal("12|Farm Road, ""Plot"" 4|Dlamini", worker("Number") & "|" & worker("Addr1") & "|" & worker("Surname"))
+        Assert.Equal("Overtime", Query(wages, "SELECT Descr FROM PayScreenFields WHERE Number = 5").Rows(0)(0))
     End Sub
 
     <Fact>

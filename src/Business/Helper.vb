@@ -115,8 +115,32 @@ Namespace Business
             Return Result
         End Function
 
+        Function ConvertDateToText(ByVal value As Object, ByVal seperator As String) As String
+            ' An empty date column (DBNull) gives an empty text.
+            If IsDBNull(value) Then Return String.Empty
+            Return ConvertDateToText(CDate(value), seperator)
+        End Function
+
+        Function QuoteCSVText(ByVal value As Object) As String
+            ' A value holding a comma or a quote is written between quotes, its quotes doubled, so
+            ' that SplitCSVLine reads it back as one value.
+            Dim text As String = CStr(value)
+            If text.Contains(",") OrElse text.Contains(Chr(34)) Then Return Chr(34) & text.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34)
+            Return text
+        End Function
+
+        Function SplitCSVLine(ByVal line As String) As String()
+            Using parser As New FileIO.TextFieldParser(New StringReader(line))
+                parser.SetDelimiters(",")
+                Return parser.ReadFields()
+            End Using
+        End Function
+
         Private Function TestDirectory(ByVal dirPath As String) As Boolean
+            ' A file named without a folder lies in the current folder, which exists.
+            If dirPath = String.Empty Then Return True
             If Not Directory.Exists(dirPath) Then Directory.CreateDirectory(dirPath)
+            Return Directory.Exists(dirPath)
         End Function
 
         Protected Function TestWorkingPath() As Boolean

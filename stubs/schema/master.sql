@@ -1,7 +1,8 @@
 -- Stand-in for the master program's database (a Jet file), which can't be had here: the SQLite
 -- tables the DD.Master.Business records read and write, and the saved queries (views) the program
 -- lists them through. Make a database with: sqlite3 FILE < stubs/schema/master.sql
--- Every column is NOT NULL with a default: text '', numbers and flags 0, dates 1900-01-01.
+-- Every column is NOT NULL with a default (text '', numbers and flags 0, dates 1900-01-01), but
+-- the dates of a worker and a farm's balance year end, which may be empty (NULL).
 
 CREATE TABLE tblCoinGroup (
     CoinGroupId TEXT NOT NULL DEFAULT '' PRIMARY KEY,
@@ -46,7 +47,7 @@ CREATE TABLE tblFarm (
     PhysicalAddress3 TEXT NOT NULL DEFAULT '',
     PhysicalAddress4 TEXT NOT NULL DEFAULT '',
     PhysicalCode TEXT NOT NULL DEFAULT '',
-    BalanceYearEndDate DATETIME NOT NULL DEFAULT '1900-01-01',
+    BalanceYearEndDate DATETIME DEFAULT '1900-01-01',
     ClearTotalsDate DATETIME NOT NULL DEFAULT '1900-01-01',
     EnvelopeR50Change BOOLEAN NOT NULL DEFAULT 0,
     EnvelopeBigBankNote INT NOT NULL DEFAULT 0,
@@ -153,9 +154,9 @@ CREATE TABLE tblEmployee (
     TaxNumber TEXT NOT NULL DEFAULT '',
     CCTrustNumber TEXT NOT NULL DEFAULT '',
     DirectiveNumber TEXT NOT NULL DEFAULT '',
-    BirthDate DATETIME NOT NULL DEFAULT '1900-01-01',
-    StartDate DATETIME NOT NULL DEFAULT '1900-01-01',
-    ResignationDate DATETIME NOT NULL DEFAULT '1900-01-01',
+    BirthDate DATETIME DEFAULT '1900-01-01',
+    StartDate DATETIME DEFAULT '1900-01-01',
+    ResignationDate DATETIME DEFAULT '1900-01-01',
     HasResignDate BOOLEAN NOT NULL DEFAULT 0,
     PhysicalAddress1 TEXT NOT NULL DEFAULT '',
     PhysicalAddress2 TEXT NOT NULL DEFAULT '',
@@ -182,10 +183,10 @@ CREATE TABLE tblEmployee (
     Annuity4 TEXT NOT NULL DEFAULT '',
     Notes TEXT NOT NULL DEFAULT '',
     EnvelopeMessage TEXT NOT NULL DEFAULT '',
-    TaxYearEndDate DATETIME NOT NULL DEFAULT '1900-01-01',
+    TaxYearEndDate DATETIME DEFAULT '1900-01-01',
     LeavePeriods REAL NOT NULL DEFAULT 0,
     LeaveDays REAL NOT NULL DEFAULT 0,
-    LastActiveDate DATETIME NOT NULL DEFAULT '1900-01-01',
+    LastActiveDate DATETIME DEFAULT '1900-01-01',
     LastBruto REAL NOT NULL DEFAULT 0,
     LastEdit REAL NOT NULL DEFAULT 0,
     LastDeduct REAL NOT NULL DEFAULT 0,
@@ -212,7 +213,7 @@ CREATE TABLE tblEmployee (
     JobTypeId TEXT NOT NULL DEFAULT '',
     EmployeeGroupId TEXT NOT NULL DEFAULT '',
     BankAccountTypeId TEXT NOT NULL DEFAULT '',
-    TaxYearStartDate DATETIME NOT NULL DEFAULT '1900-01-01',
+    TaxYearStartDate DATETIME DEFAULT '1900-01-01',
     Annuity5 TEXT NOT NULL DEFAULT '',
     Gender INT NOT NULL DEFAULT 0,
     Selected BOOLEAN NOT NULL DEFAULT 0,
