@@ -100,12 +100,12 @@ Public Class ExportData
             _writer.WriteLine("[JobDescriptions]")
             _writer.WriteLine("JobDescr,Descr")
             'TableID,Description
-            For Each CoinRow As DataRow In dtable.Rows
+            For Each JobTypeRow As DataRow In dtable.Rows
                 ' Values are joined with commas; QuoteCSVText quotes a Description holding a
                 ' comma, so that the importer reads it as one column.
-                If CType(CoinRow("LegacyId"), String).Trim.Length > 0 Then
+                If CType(JobTypeRow("LegacyId"), String).Trim.Length > 0 Then
                     'JobDescr,Descr
-                    _writer.WriteLine(QuoteCSVText(CoinRow("LegacyId")) & "," & QuoteCSVText(CoinRow("Description")))
+                    _writer.WriteLine(QuoteCSVText(JobTypeRow("LegacyId")) & "," & QuoteCSVText(JobTypeRow("Description")))
                 End If
             Next
         End If
@@ -212,10 +212,10 @@ Public Class ExportData
             _writer.WriteLine("[WorkerGroups]")
             _writer.WriteLine("WorkGroup,Descr")
             'TableID,Description
-            For Each CoinRow As DataRow In dtable.Rows
-                If CType(CoinRow("LegacyId"), String).Trim.Length > 0 Then
+            For Each GroupRow As DataRow In dtable.Rows
+                If CType(GroupRow("LegacyId"), String).Trim.Length > 0 Then
                     'WorkGroup,Descr
-                    _writer.WriteLine(QuoteCSVText(CoinRow("LegacyId")) & "," & QuoteCSVText(CoinRow("Description")))
+                    _writer.WriteLine(QuoteCSVText(GroupRow("LegacyId")) & "," & QuoteCSVText(GroupRow("Description")))
                 End If
             Next
         End If
@@ -309,17 +309,17 @@ Public Class ExportData
                         QuoteCSVText(row("Notes")) & "," & QuoteCSVText(row("EnvelopeMessage")) & "," & ConvertDateToText(row("TaxYearEndDate"), "/") & "," & _
                         QuoteCSVText(row("LeavePeriods")) & "," & QuoteCSVText(row("LeaveDays")) & "," & ConvertDateToText(row("LastActiveDate"), "/") & "," & _
                         QuoteCSVText(row("LastBruto")) & "," & QuoteCSVText(row("LastEdit")) & "," & QuoteCSVText(row("LastDeduct")) & "," & _
-                        QuoteCSVText(row("LastNetto")) & "," & QuoteCSVText(row("TempCoinGroup")) & "," & CType(ConvertBoolToText(CType(row("IsActive"), _
-                        Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("RoundOff"), Boolean)), String) & "," & CType(ConvertBoolToText( _
-                        CType(row("DeductPAYE"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("DeductUnion"), Boolean)), String) & "," & _
-                        CType(ConvertBoolToText(CType(row("DeductUIF"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("Benefits"), Boolean)), _
-                        String) & "," & CType(ConvertBoolToText(CType(row("IsTemporaryWorker"), Boolean)), String) & "," & CType(ConvertBoolToText( _
-                        CType(row("OverDeduct"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("IsContractor"), Boolean)), String) & "," & _
-                        CType(ConvertNumberToGender(CType(row("Gender"), Integer)), String) & "," & QuoteCSVText(row("PaymentMethod")) & "," & _
-                        QuoteCSVText(row("OvertimeOn")) & "," & CType(ConvertBoolToText(CType(row("NewEmployee"), Boolean)), String) & "," & _
-                        CType(ConvertBoolToText(CType(row("OldActive"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(row("Selected"), Boolean)), _
-                        String) & "," & QuoteCSVText(row("Photo")) & "," & QuoteCSVText(row("Payslip")) & "," & CType(ConvertBoolToText(CType(row( _
-                        "IsLabourBroker"), Boolean)), String) & ",")
+                        QuoteCSVText(row("LastNetto")) & "," & QuoteCSVText(row("TempCoinGroup")) & "," & ConvertBoolToText(CType(row("IsActive"), _
+                        Boolean)) & "," & ConvertBoolToText(CType(row("RoundOff"), Boolean)) & "," & ConvertBoolToText( _
+                        CType(row("DeductPAYE"), Boolean)) & "," & ConvertBoolToText(CType(row("DeductUnion"), Boolean)) & "," & _
+                        ConvertBoolToText(CType(row("DeductUIF"), Boolean)) & "," & ConvertBoolToText(CType(row("Benefits"), Boolean)) _
+                        & "," & ConvertBoolToText(CType(row("IsTemporaryWorker"), Boolean)) & "," & ConvertBoolToText( _
+                        CType(row("OverDeduct"), Boolean)) & "," & ConvertBoolToText(CType(row("IsContractor"), Boolean)) & "," & _
+                        ConvertNumberToGender(CType(row("Gender"), Integer)) & "," & QuoteCSVText(row("PaymentMethod")) & "," & _
+                        QuoteCSVText(row("OvertimeOn")) & "," & ConvertBoolToText(CType(row("NewEmployee"), Boolean)) & "," & _
+                        ConvertBoolToText(CType(row("OldActive"), Boolean)) & "," & ConvertBoolToText(CType(row("Selected"), Boolean)) _
+                        & "," & QuoteCSVText(row("Photo")) & "," & QuoteCSVText(row("Payslip")) & "," & ConvertBoolToText(CType(row( _
+                        "IsLabourBroker"), Boolean)) & ",")
 
                     For Each re In farmTable.Rows
                         If (CType(row("FarmId"), String) = CType(re("FarmId"), String)) Then
@@ -370,7 +370,7 @@ Public Class ExportData
                     If Convert.ToBoolean(InStr(FormulaString, "IF A025 >= B004 THEN B = 1 ENDIF")) = True Then Application.DoEvents()
 
                     '0 Payfield,1 ='Number,2 ='Tipe,3 ='Descr,4 ='Editable,5 ='NegBal,6 ='PrintWage,7 ='PrintNot0,8 ='ClearPEnd,9 ='ClearYEnd,10 ='FormatHour,11 ='Decimals,12 ='Factor,13 ='PercTaxable,14 ='CalcSick,15 ='InclBenefits,16 ='FColor,17 ='BColor,18 ='SColor,19 ='CalcLeavePeriods,20 ='Changed,21 ='FullHours,22 ='Formula,23 ='CalcUIF,24 ='Equity
-                    _writer.WriteLine(QuoteCSVText(PayFieldRow("LegacyId")) & "," & CType(CInt(PayFieldRow("Type")), String) & "," & QuoteCSVText(PayFieldRow("Description")) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Editable"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("NegativeBalance"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("PrintWage"), Boolean)), String) & "," & QuoteCSVText(PayFieldRow("PrintNotZero")) & "," & CType(ConvertBoolToText(CType(PayFieldRow("ClearPeriodEnd"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("ClearYearEnd"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("FormatHour"), Boolean)), String) & "," & QuoteCSVText(PayFieldRow("Decimals")) & "," & QuoteCSVText(PayFieldRow("Factor")) & "," & QuoteCSVText(PayFieldRow("PercentageTaxable")) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateSick"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("IncludeBenefits"), Boolean)), String) & "," & CType(CInt(PayFieldRow("ForeColor")), String) & "," & CType(CInt(PayFieldRow("BackColor")), String) & "," & CType(CInt(PayFieldRow("SColor")), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateLeavePeriods"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Changed"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("FullHours"), Boolean)), String) & "," & QuoteCSVText(FormulaString) & "," & CType(ConvertBoolToText(CType(PayFieldRow("CalculateUIF"), Boolean)), String) & "," & CType(ConvertBoolToText(CType(PayFieldRow("Equity"), Boolean)), String))
+                    _writer.WriteLine(QuoteCSVText(PayFieldRow("LegacyId")) & "," & CType(CInt(PayFieldRow("Type")), String) & "," & QuoteCSVText(PayFieldRow("Description")) & "," & ConvertBoolToText(CType(PayFieldRow("Editable"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("NegativeBalance"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("PrintWage"), Boolean)) & "," & QuoteCSVText(PayFieldRow("PrintNotZero")) & "," & ConvertBoolToText(CType(PayFieldRow("ClearPeriodEnd"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("ClearYearEnd"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("FormatHour"), Boolean)) & "," & QuoteCSVText(PayFieldRow("Decimals")) & "," & QuoteCSVText(PayFieldRow("Factor")) & "," & QuoteCSVText(PayFieldRow("PercentageTaxable")) & "," & ConvertBoolToText(CType(PayFieldRow("CalculateSick"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("IncludeBenefits"), Boolean)) & "," & CType(CInt(PayFieldRow("ForeColor")), String) & "," & CType(CInt(PayFieldRow("BackColor")), String) & "," & CType(CInt(PayFieldRow("SColor")), String) & "," & ConvertBoolToText(CType(PayFieldRow("CalculateLeavePeriods"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("Changed"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("FullHours"), Boolean)) & "," & QuoteCSVText(FormulaString) & "," & ConvertBoolToText(CType(PayFieldRow("CalculateUIF"), Boolean)) & "," & ConvertBoolToText(CType(PayFieldRow("Equity"), Boolean)))
 
                 End If
             Next
@@ -600,7 +600,6 @@ Public Class ExportData
         Dim Count As Integer
 
         Dim MyString As String
-        Dim MyString1 As String
 
         myFileStreamReader = _
         New FileStream(location, _
@@ -628,8 +627,7 @@ Public Class ExportData
                 ' OleDbDataAdapter.Fill names its table "Table", so each row element is renamed
                 ' after the given table. For a tblFarm dump, <Table> becomes <tblFarm>. Only whole
                 ' "<Table>" and "</Table>" tags change.
-                MyString1 = MyString.Replace("<Table>", "<" & table & ">")
-                MyString = MyString1.Replace("</Table>", "</" & table & ">")
+                MyString = MyString.Replace("<Table>", "<" & table & ">").Replace("</Table>", "</" & table & ">")
                 myStreamWriter.WriteLine(MyString)
 
             End If
@@ -764,7 +762,7 @@ Public Class ExportData
         Dim dt, NewTable As DataTable
         Dim i As Integer
         Dim pdate As Date
-        Dim MOnth, Year, Day As String
+        Dim Month, Year, Day As String
 
         WriteDls1XML()
         TempDls1XML()
@@ -841,7 +839,7 @@ Public Class ExportData
                 ' Column 1 is EndDate. It takes the pay date as text, unchanged.
                 NewTable.Rows(i).Item(1) = dt.Rows(i).Item(0).ToString
 
-                If i - 1 = -1 Then
+                If i = 0 Then
                     ' The first period has no previous pay date, so its start is fixed at
                     ' 1899-01-01.
                     NewTable.Rows(i).Item(0) = "1899-01-01"
@@ -850,10 +848,9 @@ Public Class ExportData
                     ' month at 5-6 and the day at 8-9, as in yyyy-MM-dd. Any other layout gives
                     ' wrong parts or an exception from Substring or CInt.
                     Year = dt.Rows(i - 1).Item(0).ToString.Substring(0, 4)
-                    MOnth = dt.Rows(i - 1).Item(0).ToString.Substring(5, 2)
+                    Month = dt.Rows(i - 1).Item(0).ToString.Substring(5, 2)
                     Day = dt.Rows(i - 1).Item(0).ToString.Substring(8, 2)
-                    pdate = Date.MinValue
-                    pdate = DateSerial(CInt(Year), CInt(MOnth), CInt(Day))
+                    pdate = DateSerial(CInt(Year), CInt(Month), CInt(Day))
                     ' The day is added after building the date so that month and year ends roll
                     ' over. For example, 2015-12-31 gives a start of 2016-01-01.
                     pdate = pdate.AddDays(1)
@@ -861,9 +858,9 @@ Public Class ExportData
                     ' Month and day are padded to two digits so the start date keeps the
                     ' yyyy-MM-dd form, e.g. April 1 gives "04" and "01".
                     If CStr(pdate.Month).Length = 1 Then
-                        MOnth = "0" & CStr(pdate.Month)
+                        Month = "0" & CStr(pdate.Month)
                     Else
-                        MOnth = CStr(pdate.Month)
+                        Month = CStr(pdate.Month)
                     End If
                     If CStr(pdate.Day).Length = 1 Then
                         Day = "0" & CStr(pdate.Day)
@@ -871,7 +868,7 @@ Public Class ExportData
                         Day = CStr(pdate.Day)
                     End If
 
-                    NewTable.Rows(i).Item(0) = Year & "-" & MOnth & "-" & Day
+                    NewTable.Rows(i).Item(0) = Year & "-" & Month & "-" & Day
 
                 End If
 
