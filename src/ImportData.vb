@@ -887,7 +887,7 @@ Public Class ImportData
         ' throws. This line is outside the Try, so that exception goes to ImportXML, which rolls
         ' the import back and passes it on. The same holds for the key line at the top of each XML
         ' record method.
-        _legacyId = node("CoinGroup").InnerText.ToString.Trim
+        _legacyId = node("CoinGroup").InnerText.Trim
         Try
             Dim _item As CoinGroup = _coingroups.Find(AddressOf GetCoinGroup)
             If Not _item Is Nothing Then
@@ -895,9 +895,9 @@ Public Class ImportData
                 _coingroups.Remove(_item)
                 _coingroup.MarkOld()
             End If
-            _coingroup.Description = node("Descr").InnerText.ToString.Trim
+            _coingroup.Description = node("Descr").InnerText.Trim
             If _coingroup.Description.Trim.Length = 0 Then _coingroup.Description = _legacyId
-            _coingroup.LegacyId = node("CoinGroup").InnerText.ToString.Trim
+            _coingroup.LegacyId = node("CoinGroup").InnerText.Trim
             _coingroup.LegacyDbId = DbFilename
             If Not _coingroup.IsValid Then
                 Dim coinForm As New frmCoinGroup(_coingroup, False)
@@ -940,7 +940,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddCompanyRecord(ByVal node As Xml.XmlNode, ByRef company As String, ByRef FormRef As Form)
         Dim _compny As New Company(DDApplication.Manager.MasterEngine)
-        _legacyId = node("PAYERefNr").InnerText.ToString.Trim
+        _legacyId = node("PAYERefNr").InnerText.Trim
         Try
             Dim _item As Company = _companies.Find(AddressOf GetCompany)
             If Not _item Is Nothing Then
@@ -949,12 +949,12 @@ Public Class ImportData
                 Exit Sub
             End If
             _compny.LegacyId = _legacyId
-            _compny.Description = node("TradeName").InnerText.ToString.Trim
-            _compny.PAYERefNumber = node("PAYERefNr").InnerText.ToString.Trim
-            _compny.UIFRefNumber = node("UIFRefNr").InnerText.ToString.Trim
-            _compny.CompanyRegistration = node("CompReg").InnerText.ToString.Trim
-            _compny.DiplomaticIndemnity = ConvertTextToBool(node("DipInd").InnerText.ToString.Trim)
-            _compny.IRP5Number = node("IRP5No").InnerText.ToString.Trim
+            _compny.Description = node("TradeName").InnerText.Trim
+            _compny.PAYERefNumber = node("PAYERefNr").InnerText.Trim
+            _compny.UIFRefNumber = node("UIFRefNr").InnerText.Trim
+            _compny.CompanyRegistration = node("CompReg").InnerText.Trim
+            _compny.DiplomaticIndemnity = ConvertTextToBool(node("DipInd").InnerText.Trim)
+            _compny.IRP5Number = node("IRP5No").InnerText.Trim
             ' company receives the new RecordID before validation and saving, because
             ' AddFarmRecord links the farm through it right after this call.
             company = _compny.RecordID
@@ -989,7 +989,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddFarmRecord(ByVal node As Xml.XmlNode, ByRef company As String, ByRef FormRef As Form)
         Dim _farm As New Farm(DDApplication.Manager.MasterEngine)
-        _legacyId = node("ID").InnerText.ToString.Trim
+        _legacyId = node("ID").InnerText.Trim
         Try
             Dim _item As Farm = _farms.Find(AddressOf GetFarm)
             If Not _item Is Nothing Then
@@ -1001,49 +1001,49 @@ Public Class ImportData
             ' save a farm when it is empty.
             _farm.CompanyId = company.Trim
             _farm.DistrictId = ApplicationManager.DefaultDistrict.RecordID
-            _farm.BankCompanyAccountTypeId = node("AccType").InnerText.ToString.Trim
-            _farm.Description = node("CompanyName").InnerText.ToString.Trim
-            _farm.ContactPerson = node("ContactPerson").InnerText.ToString.Trim
-            _farm.Telephone = node("CPhone").InnerText.ToString.Trim
-            _farm.Fax = node("CFax").InnerText.ToString.Trim
-            _farm.Email = node("CEmail").InnerText.ToString.Trim
-            _farm.PostalAddress1 = node("CAddr1").InnerText.ToString.Trim
-            _farm.PostalAddress2 = node("CAddr2").InnerText.ToString.Trim
-            _farm.PostalAddress3 = node("CAddr3").InnerText.ToString.Trim
-            _farm.PostalAddress4 = node("CAddr4").InnerText.ToString.Trim
-            _farm.PostalCode = node("CPCode").InnerText.ToString.Trim
+            _farm.BankCompanyAccountTypeId = node("AccType").InnerText.Trim
+            _farm.Description = node("CompanyName").InnerText.Trim
+            _farm.ContactPerson = node("ContactPerson").InnerText.Trim
+            _farm.Telephone = node("CPhone").InnerText.Trim
+            _farm.Fax = node("CFax").InnerText.Trim
+            _farm.Email = node("CEmail").InnerText.Trim
+            _farm.PostalAddress1 = node("CAddr1").InnerText.Trim
+            _farm.PostalAddress2 = node("CAddr2").InnerText.Trim
+            _farm.PostalAddress3 = node("CAddr3").InnerText.Trim
+            _farm.PostalAddress4 = node("CAddr4").InnerText.Trim
+            _farm.PostalCode = node("CPCode").InnerText.Trim
 
-            _farm.PhysicalAddress1 = node("PAddr1").InnerText.ToString.Trim
-            _farm.PhysicalAddress2 = node("PAddr2").InnerText.ToString.Trim
-            _farm.PhysicalAddress3 = node("PAddr3").InnerText.ToString.Trim
-            _farm.PhysicalAddress4 = node("PAddr4").InnerText.ToString.Trim
-            _farm.PhysicalCode = node("PPCode").InnerText.ToString.Trim
+            _farm.PhysicalAddress1 = node("PAddr1").InnerText.Trim
+            _farm.PhysicalAddress2 = node("PAddr2").InnerText.Trim
+            _farm.PhysicalAddress3 = node("PAddr3").InnerText.Trim
+            _farm.PhysicalAddress4 = node("PAddr4").InnerText.Trim
+            _farm.PhysicalCode = node("PPCode").InnerText.Trim
 
-            _farm.BalanceYearEndDate = ConvertTextToDate(node("BalanceYearEndDate").InnerText.ToString.Trim, "-")
-            _farm.EnvelopeR50Change = ConvertTextToBool(node("EnvelopeR20Change").InnerText.ToString.Trim)
-            _farm.EnvelopeBigBankNote = CInt(node("EnvelopeBigBanknote").InnerText.ToString.Trim)
-            _farm.BankCompanyCode = node("CompCode").InnerText.ToString.Trim
-            _farm.BankCompName = node("CompName").InnerText.ToString.Trim
-            _farm.BankCompanyAccountNumber = node("CompAccNo").InnerText.ToString.Trim
-            _farm.BankUserRef = node("UserRef").InnerText.ToString.Trim
-            _farm.BankACBService = node("ACBService").InnerText.ToString.Trim
-            _farm.BankLanguage = node("BankLanguage").InnerText.ToString.Trim
-            _farm.BankClass = node("Class").InnerText.ToString.Trim
-            _farm.BankCode = node("BankCode").InnerText.ToString.Trim
-            _farm.BankTaxCode = node("TaxCode").InnerText.ToString.Trim
-            _farm.BankBatchNo = node("BatchNo").InnerText.ToString.Trim
-            _farm.Test = node("Test").InnerText.ToString.Trim
-            _farm.BankPaymentMethod = node("PayMethod").InnerText.ToString.Trim
-            _farm.SickDaysInFirstMonths = CDbl(node("SickDaysInFirstMnths").InnerText.ToString.Trim)
-            _farm.SickFirstMonths = CInt(node("SickFirstMonths").InnerText.ToString.Trim)
+            _farm.BalanceYearEndDate = ConvertTextToDate(node("BalanceYearEndDate").InnerText.Trim, "-")
+            _farm.EnvelopeR50Change = ConvertTextToBool(node("EnvelopeR20Change").InnerText.Trim)
+            _farm.EnvelopeBigBankNote = CInt(node("EnvelopeBigBanknote").InnerText.Trim)
+            _farm.BankCompanyCode = node("CompCode").InnerText.Trim
+            _farm.BankCompName = node("CompName").InnerText.Trim
+            _farm.BankCompanyAccountNumber = node("CompAccNo").InnerText.Trim
+            _farm.BankUserRef = node("UserRef").InnerText.Trim
+            _farm.BankACBService = node("ACBService").InnerText.Trim
+            _farm.BankLanguage = node("BankLanguage").InnerText.Trim
+            _farm.BankClass = node("Class").InnerText.Trim
+            _farm.BankCode = node("BankCode").InnerText.Trim
+            _farm.BankTaxCode = node("TaxCode").InnerText.Trim
+            _farm.BankBatchNo = node("BatchNo").InnerText.Trim
+            _farm.Test = node("Test").InnerText.Trim
+            _farm.BankPaymentMethod = node("PayMethod").InnerText.Trim
+            _farm.SickDaysInFirstMonths = CDbl(node("SickDaysInFirstMnths").InnerText.Trim)
+            _farm.SickFirstMonths = CInt(node("SickFirstMonths").InnerText.Trim)
             ' ClearTotalsDate is read from the same BalanceYearEndDate element.
-            _farm.ClearTotalsDate = ConvertTextToDate(node("BalanceYearEndDate").InnerText.ToString.Trim, "-")
-            _farm.VacationType = node("VacationType").InnerText.ToString.Trim
+            _farm.ClearTotalsDate = ConvertTextToDate(node("BalanceYearEndDate").InnerText.Trim, "-")
+            _farm.VacationType = node("VacationType").InnerText.Trim
 
-            _farm.LeaveDaysPerYear = CDbl(node("VacationDays").InnerText.ToString.Trim)
+            _farm.LeaveDaysPerYear = CDbl(node("VacationDays").InnerText.Trim)
 
-            _farm.HrVacForHoursWorked = CDbl(node("HrVacForHoursWorked").InnerText.ToString.Trim)
-            _farm.DayVacForDaysWorked = CDbl(node("DayVacForDaysWorked").InnerText.ToString.Trim)
+            _farm.HrVacForHoursWorked = CDbl(node("HrVacForHoursWorked").InnerText.Trim)
+            _farm.DayVacForDaysWorked = CDbl(node("DayVacForDaysWorked").InnerText.Trim)
 
             _farm.LegacyId = _legacyId
             _farm.LegacyDbId = DbFilename
@@ -1097,7 +1097,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddJobDescriptionRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _jobtype As New JobType(DDApplication.Manager.MasterEngine)
-        _legacyId = node("JobDescr").InnerText.ToString.Trim
+        _legacyId = node("JobDescr").InnerText.Trim
         Try
             Dim _item As JobType = _jobtypes.Find(AddressOf GetJobType)
             If Not _item Is Nothing Then
@@ -1105,11 +1105,11 @@ Public Class ImportData
                 _jobtypes.Remove(_item)
                 _jobtype.MarkOld()
             End If
-            _jobtype.Description = node("Descr").InnerText.ToString.Trim
+            _jobtype.Description = node("Descr").InnerText.Trim
             _jobtype.LegacyId = _legacyId.Trim
             _jobtype.LegacyDbId = DbFilename
             If Not _jobtype.IsValid Then
-                _jobtype.Description = node("Descr").InnerText.ToString.Trim & "(" & node("JobDescr").InnerText.ToString.Trim & ")"
+                _jobtype.Description = node("Descr").InnerText.Trim & "(" & node("JobDescr").InnerText.Trim & ")"
                 If Not _jobtype.IsValid Then
                     Dim coinForm As New frmJobType(_jobtype, False)
                     If coinForm.ShowDialog() = DialogResult.OK Then
@@ -1153,7 +1153,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddLanguageRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _language As New Language(DDApplication.Manager.MasterEngine)
-        _legacyId = node("Description").InnerText.ToString.Trim
+        _legacyId = node("Description").InnerText.Trim
         Try
             Dim _item As Language = _languages.Find(AddressOf GetLanguage)
             If Not _item Is Nothing Then
@@ -1161,8 +1161,8 @@ Public Class ImportData
                 _languages.Remove(_item)
                 _language.MarkOld()
             End If
-            _language.Description = node("Description").InnerText.ToString.Trim
-            _language.LegacyId = node("Description").InnerText.ToString.Trim
+            _language.Description = node("Description").InnerText.Trim
+            _language.LegacyId = node("Description").InnerText.Trim
             _language.LegacyDbId = DbFilename
             _language.ApplyChanges()
             _languages.Add(_language)
@@ -1180,7 +1180,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddPayScreenFieldsRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _payfield As New PayField(DDApplication.Manager.MasterEngine)
-        _legacyId = node("Number").InnerText.ToString.Trim
+        _legacyId = node("Number").InnerText.Trim
         Try
             Dim _item As PayField = _payfields.Find(AddressOf GetPayField)
             If Not _item Is Nothing Then
@@ -1188,31 +1188,31 @@ Public Class ImportData
                 _payfields.Remove(_item)
                 _payfield.MarkOld()
             End If
-            If node("Descr").InnerText.ToString.Trim.Length > 0 Then
-                _payfield.Number = CInt(node("Number").InnerText.ToString.Trim)
-                _payfield.Type = CInt(node("Tipe").InnerText.ToString.Trim)
-                _payfield.Description = node("Descr").InnerText.ToString.Trim
-                _payfield.Editable = ConvertTextToBool(node("Editable").InnerText.ToString.Trim)
-                _payfield.NegativeBalance = ConvertTextToBool(node("NegBal").InnerText.ToString.Trim)
-                _payfield.PrintWage = ConvertTextToBool(node("PrintWage").InnerText.ToString.Trim)
-                _payfield.PrintNotZero = node("PrintNot0").InnerText.ToString.Trim
-                _payfield.ClearPeriodEnd = ConvertTextToBool(node("ClearPEnd").InnerText.ToString.Trim)
-                _payfield.ClearYearEnd = ConvertTextToBool(node("ClearYEnd").InnerText.ToString.Trim)
-                _payfield.FormatHour = ConvertTextToBool(node("FormatHour").InnerText.ToString.Trim)
-                _payfield.Decimals = CShort(node("Decimals").InnerText.ToString.Trim)
-                _payfield.Factor = CShort(node("Factor").InnerText.ToString.Trim)
-                _payfield.PercentageTaxable = CInt(node("PercTaxable").InnerText.ToString.Trim)
-                _payfield.CalculateSick = ConvertTextToBool(node("CalcSick").InnerText.ToString.Trim)
-                _payfield.IncludeBenefits = ConvertTextToBool(node("InclBenefits").InnerText.ToString.Trim)
-                _payfield.ForeColor = CInt(node("FColor").InnerText.ToString.Trim)
-                _payfield.BackColor = CInt(node("BColor").InnerText.ToString.Trim)
-                _payfield.SColor = CInt(node("SColor").InnerText.ToString.Trim)
-                _payfield.CalculateLeavePeriods = ConvertTextToBool(node("CalcLeavePeriods").InnerText.ToString.Trim)
-                _payfield.Changed = ConvertTextToBool(node("Changed").InnerText.ToString.Trim)
-                _payfield.FullHours = ConvertTextToBool(node("FullHours").InnerText.ToString.Trim)
-                _payfield.Formula = node("Formula").InnerText.ToString.Trim
-                _payfield.CalculateUIF = ConvertTextToBool(node("CalcUIF").InnerText.ToString.Trim)
-                _payfield.Equity = CBool(node("Equity").InnerText.ToString.Trim)
+            If node("Descr").InnerText.Trim.Length > 0 Then
+                _payfield.Number = CInt(node("Number").InnerText.Trim)
+                _payfield.Type = CInt(node("Tipe").InnerText.Trim)
+                _payfield.Description = node("Descr").InnerText.Trim
+                _payfield.Editable = ConvertTextToBool(node("Editable").InnerText.Trim)
+                _payfield.NegativeBalance = ConvertTextToBool(node("NegBal").InnerText.Trim)
+                _payfield.PrintWage = ConvertTextToBool(node("PrintWage").InnerText.Trim)
+                _payfield.PrintNotZero = node("PrintNot0").InnerText.Trim
+                _payfield.ClearPeriodEnd = ConvertTextToBool(node("ClearPEnd").InnerText.Trim)
+                _payfield.ClearYearEnd = ConvertTextToBool(node("ClearYEnd").InnerText.Trim)
+                _payfield.FormatHour = ConvertTextToBool(node("FormatHour").InnerText.Trim)
+                _payfield.Decimals = CShort(node("Decimals").InnerText.Trim)
+                _payfield.Factor = CShort(node("Factor").InnerText.Trim)
+                _payfield.PercentageTaxable = CInt(node("PercTaxable").InnerText.Trim)
+                _payfield.CalculateSick = ConvertTextToBool(node("CalcSick").InnerText.Trim)
+                _payfield.IncludeBenefits = ConvertTextToBool(node("InclBenefits").InnerText.Trim)
+                _payfield.ForeColor = CInt(node("FColor").InnerText.Trim)
+                _payfield.BackColor = CInt(node("BColor").InnerText.Trim)
+                _payfield.SColor = CInt(node("SColor").InnerText.Trim)
+                _payfield.CalculateLeavePeriods = ConvertTextToBool(node("CalcLeavePeriods").InnerText.Trim)
+                _payfield.Changed = ConvertTextToBool(node("Changed").InnerText.Trim)
+                _payfield.FullHours = ConvertTextToBool(node("FullHours").InnerText.Trim)
+                _payfield.Formula = node("Formula").InnerText.Trim
+                _payfield.CalculateUIF = ConvertTextToBool(node("CalcUIF").InnerText.Trim)
+                _payfield.Equity = CBool(node("Equity").InnerText.Trim)
 
                 _payfield.LegacyId = _legacyId
                 _payfield.LegacyDbId = DbFilename
@@ -1240,7 +1240,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddWorkerGroupsRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _empgroup As New EmployeeGroup(DDApplication.Manager.MasterEngine)
-        _legacyId = node("WorkGroup").InnerText.ToString.Trim
+        _legacyId = node("WorkGroup").InnerText.Trim
         Try
             Dim _item As EmployeeGroup = _employeegroups.Find(AddressOf GetEmployeeGroup)
             If Not _item Is Nothing Then
@@ -1248,8 +1248,8 @@ Public Class ImportData
                 _employeegroups.Remove(_item)
                 _empgroup.MarkOld()
             End If
-            _empgroup.Description = node("Descr").InnerText.ToString.Trim
-            _empgroup.LegacyId = node("WorkGroup").InnerText.ToString.Trim
+            _empgroup.Description = node("Descr").InnerText.Trim
+            _empgroup.LegacyId = node("WorkGroup").InnerText.Trim
             _empgroup.LegacyDbId = DbFilename
             If Not _empgroup.IsValid Then
                 Dim empgroupForm As New frmEmployeeGroup(_empgroup, False)
@@ -1290,9 +1290,9 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddWorkerPayFieldRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _empgroup As New EmployeePayField(DDApplication.Manager.MasterEngine)
-        _legacyId = node("WorkerNumber").InnerText.ToString.Trim & "|" & node("FieldNumber").InnerText.ToString.Trim
+        _legacyId = node("WorkerNumber").InnerText.Trim & "|" & node("FieldNumber").InnerText.Trim
         Try
-            DirectCast(FormRef.Controls("lblName"), Label).Text = DirectCast(FormRef.Controls("lblName"), Label).Text & "   " & node("WorkerNumber").InnerText.ToString.Trim
+            DirectCast(FormRef.Controls("lblName"), Label).Text = DirectCast(FormRef.Controls("lblName"), Label).Text & "   " & node("WorkerNumber").InnerText.Trim
 
             Dim _item As EmployeePayField = _emppayfields.Find(AddressOf GetEmpPayField)
             If Not _item Is Nothing Then
@@ -1300,10 +1300,10 @@ Public Class ImportData
                 _emppayfields.Remove(_item)
                 _empgroup.MarkOld()
             End If
-            _empgroup.EmployeeId = node("WorkerNumber").InnerText.ToString.Trim
-            _empgroup.PayFieldId = node("FieldNumber").InnerText.ToString.Trim
-            _empgroup.FieldIni = CDbl(node("FieldIni").InnerText.ToString.Trim)
-            _empgroup.FieldValue = CDbl(node("FieldValue").InnerText.ToString.Trim)
+            _empgroup.EmployeeId = node("WorkerNumber").InnerText.Trim
+            _empgroup.PayFieldId = node("FieldNumber").InnerText.Trim
+            _empgroup.FieldIni = CDbl(node("FieldIni").InnerText.Trim)
+            _empgroup.FieldValue = CDbl(node("FieldValue").InnerText.Trim)
 
             _empgroup.FieldIni = CDbl(node("FieldIni").InnerText)
             _empgroup.FieldValue = CDbl(node("FieldValue").InnerText)
@@ -1312,7 +1312,7 @@ Public Class ImportData
             _empgroup.LegacyDbId = DbFilename
             ' GetEmployeeByNumber compares only the number part of each worker's key. The first
             ' worker with that number is used, whatever company it belongs to.
-            _legacyId = node("WorkerNumber").InnerText.ToString.Trim
+            _legacyId = node("WorkerNumber").InnerText.Trim
             Dim _emp As Employee = _employees.Find(AddressOf GetEmployeeByNumber)
             If _emp Is Nothing Then Exit Sub
             _empgroup.EmployeeId = _emp.RecordID
@@ -1341,7 +1341,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddWorkersRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _employee As New Employee(DDApplication.Manager.MasterEngine, False)
-        _legacyId = node("Number").InnerText.ToString.Trim & "|" & node("Company").InnerText.ToString.Trim
+        _legacyId = node("Number").InnerText.Trim & "|" & node("Company").InnerText.Trim
         Try
             Dim _item As Employee = _employees.Find(AddressOf GetEmployee)
             If Not _item Is Nothing Then
@@ -1349,12 +1349,12 @@ Public Class ImportData
                 _employees.Remove(_item)
                 _employee.MarkOld()
             End If
-            _employee.FirstName = node("FirstName").InnerText.ToString.Trim
-            _employee.Initials = node("Initials").InnerText.ToString.Trim
-            _employee.Surname = node("Surname").InnerText.ToString.Trim
+            _employee.FirstName = node("FirstName").InnerText.Trim
+            _employee.Initials = node("Initials").InnerText.Trim
+            _employee.Surname = node("Surname").InnerText.Trim
             ' Spaces are removed first, so a blank date written as " - - " becomes "--" and maps
             ' to DateTime.MinValue.
-            Dim strDateOfBirth As String = node("BirthDate").InnerText.ToString.Trim.Replace(" ", "")
+            Dim strDateOfBirth As String = node("BirthDate").InnerText.Trim.Replace(" ", "")
             If strDateOfBirth = "--" Then
                 _employee.BirthDate = DateTime.MinValue
             Else
@@ -1362,7 +1362,7 @@ Public Class ImportData
             End If
 
             Try
-                _employee.IdNumber = node("IDNr").InnerText.ToString.Trim
+                _employee.IdNumber = node("IDNr").InnerText.Trim
 
             Catch ex As Exception
                 _employee.IdNumber = ""
@@ -1375,11 +1375,11 @@ Public Class ImportData
                 _employee.IdNumber = ""
             End If
 
-            _employee.PassportNumber = node("PassportNr").InnerText.ToString.Trim
-            _employee.Nickname = node("Nickname").InnerText.ToString.Trim
+            _employee.PassportNumber = node("PassportNr").InnerText.Trim
+            _employee.Nickname = node("Nickname").InnerText.Trim
 
             Try
-                _employee.CoinNumber = node("CoinNr").InnerText.ToString.Trim
+                _employee.CoinNumber = node("CoinNr").InnerText.Trim
 
             Catch ex As Exception
                 _employee.CoinNumber = ""
@@ -1390,46 +1390,46 @@ Public Class ImportData
             End If
 
 
-            _employee.TaxNumber = node("TaxNr").InnerText.ToString.Trim
-            _employee.CCTrustNumber = node("CCTrustNr").InnerText.ToString.Trim
-            _employee.DirectiveNumber = node("DirectiveNr").InnerText.ToString.Trim
-            _employee.BankBranch = node("BankBranch").InnerText.ToString.Trim
-            _employee.BankAccountNumber = node("AccNo").InnerText.ToString.Trim
-            _employee.BankAccountName = node("AccName").InnerText.ToString.Trim
+            _employee.TaxNumber = node("TaxNr").InnerText.Trim
+            _employee.CCTrustNumber = node("CCTrustNr").InnerText.Trim
+            _employee.DirectiveNumber = node("DirectiveNr").InnerText.Trim
+            _employee.BankBranch = node("BankBranch").InnerText.Trim
+            _employee.BankAccountNumber = node("AccNo").InnerText.Trim
+            _employee.BankAccountName = node("AccName").InnerText.Trim
 
 
-            _employee.PaymentMethod = node("PaymentMet").InnerText.ToString.Trim
-            _employee.OvertimeOn = node("OvertimeOn").InnerText.ToString.Trim
+            _employee.PaymentMethod = node("PaymentMet").InnerText.Trim
+            _employee.OvertimeOn = node("OvertimeOn").InnerText.Trim
 
             ' RoundCent is set only when the text is non-empty. Otherwise an existing worker keeps
             ' its old value and a new one keeps its default.
-            If node("RoundCent").InnerText IsNot Nothing And node("RoundCent").InnerText.ToString <> String.Empty Then
-                If node("RoundCent").InnerText.ToString.Trim <> "" Then
-                    _employee.RoundCent = CInt(node("RoundCent").InnerText.ToString.Trim)
+            If node("RoundCent").InnerText IsNot Nothing And node("RoundCent").InnerText <> String.Empty Then
+                If node("RoundCent").InnerText.Trim <> "" Then
+                    _employee.RoundCent = CInt(node("RoundCent").InnerText.Trim)
                 End If
             End If
 
-            If node("UIFreason").InnerText IsNot Nothing And node("UIFreason").InnerText.ToString <> String.Empty Then
+            If node("UIFreason").InnerText IsNot Nothing And node("UIFreason").InnerText <> String.Empty Then
                 _employee.UIFReason = node("UIFreason").InnerText.Trim
             End If
 
             ' Dates are tried with "-" and then with "/" separators. A start date that parses with
             ' neither becomes DateTime.MinValue.
             Try
-                _employee.StartDate = ConvertTextToDate(node("StartDate").InnerText.ToString.Trim, "-")
+                _employee.StartDate = ConvertTextToDate(node("StartDate").InnerText.Trim, "-")
             Catch ex As Exception
                 Try
-                    _employee.StartDate = ConvertTextToDate(node("StartDate").InnerText.ToString.Trim, "/")
+                    _employee.StartDate = ConvertTextToDate(node("StartDate").InnerText.Trim, "/")
                 Catch ex1 As Exception
                     _employee.StartDate = DateTime.MinValue
                 End Try
             End Try
 
             Try
-                _employee.ResignationDate = ConvertTextToDate(node("ResignationDate").InnerText.ToString.Trim, "-")
+                _employee.ResignationDate = ConvertTextToDate(node("ResignationDate").InnerText.Trim, "-")
             Catch ex As Exception
                 Try
-                    _employee.ResignationDate = ConvertTextToDate(node("ResignationDate").InnerText.ToString.Trim, "/")
+                    _employee.ResignationDate = ConvertTextToDate(node("ResignationDate").InnerText.Trim, "/")
                 Catch ex1 As Exception
                     ' An unparseable resignation date becomes DateTime.MaxValue, year 9999, which
                     ' the check below treats as no resignation.
@@ -1446,156 +1446,156 @@ Public Class ImportData
 
             ' Address elements are optional. A missing one leaves that address line as it was.
             If Not node("Addr1") Is Nothing Then
-                _employee.PhysicalAddress.Line1 = node("Addr1").InnerText.ToString.Trim
+                _employee.PhysicalAddress.Line1 = node("Addr1").InnerText.Trim
             End If
 
             If Not node("Addr2") Is Nothing Then
-                _employee.PhysicalAddress.Line2 = node("Addr2").InnerText.ToString.Trim
+                _employee.PhysicalAddress.Line2 = node("Addr2").InnerText.Trim
             End If
 
             If Not node("Addr3") Is Nothing Then
-                _employee.PhysicalAddress.Line3 = node("Addr3").InnerText.ToString.Trim
+                _employee.PhysicalAddress.Line3 = node("Addr3").InnerText.Trim
             End If
 
             If Not node("Addr4") Is Nothing Then
-                _employee.PhysicalAddress.Line4 = node("Addr4").InnerText.ToString.Trim
+                _employee.PhysicalAddress.Line4 = node("Addr4").InnerText.Trim
             End If
 
             If Not node("Code") Is Nothing Then
-                _employee.PhysicalAddress.Code = node("Code").InnerText.ToString.Trim
+                _employee.PhysicalAddress.Code = node("Code").InnerText.Trim
             End If
             ' Numeric elements handled this way are optional: a missing or blank one gives 0.
             If node("StartWage") Is Nothing Then
                 _employee.StartWage = 0.0
             Else
-                If node("StartWage").InnerText.ToString.Trim = String.Empty Then
+                If node("StartWage").InnerText.Trim = String.Empty Then
                     _employee.StartWage = 0.0
                 Else
-                    _employee.StartWage = CDbl(node("StartWage").InnerText.ToString.Trim)
+                    _employee.StartWage = CDbl(node("StartWage").InnerText.Trim)
                 End If
             End If
 
             If node("CurrentWage") Is Nothing Then
                 _employee.CurrentWage = 0.0
             Else
-                If node("CurrentWage").InnerText.ToString.Trim = String.Empty Then
+                If node("CurrentWage").InnerText.Trim = String.Empty Then
                     _employee.CurrentWage = 0.0
                 Else
-                    _employee.CurrentWage = CDbl(node("CurrentWage").InnerText.ToString.Trim)
+                    _employee.CurrentWage = CDbl(node("CurrentWage").InnerText.Trim)
                 End If
             End If
 
             If node("PeriodLength") Is Nothing Then
                 _employee.PeriodLength = 0.0
             Else
-                If node("PeriodLength").InnerText.ToString.Trim = String.Empty Then
+                If node("PeriodLength").InnerText.Trim = String.Empty Then
                     _employee.PeriodLength = 0.0
                 Else
-                    _employee.PeriodLength = CDbl(node("PeriodLength").InnerText.ToString.Trim)
+                    _employee.PeriodLength = CDbl(node("PeriodLength").InnerText.Trim)
                 End If
             End If
             ' AnnualLeave falls back to 0 on any failure, including a missing element.
             Try
-                _employee.AnnualLeave = CDbl(node("AnnualLeave").InnerText.ToString)
+                _employee.AnnualLeave = CDbl(node("AnnualLeave").InnerText)
             Catch ex As Exception
                 _employee.AnnualLeave = 0.0
             End Try
             If node("PAYERate") Is Nothing Then
                 _employee.PAYERate = 0.0
             Else
-                If node("PAYERate").InnerText.ToString.Trim = String.Empty Then
+                If node("PAYERate").InnerText.Trim = String.Empty Then
                     _employee.PAYERate = 0.0
                 Else
-                    _employee.PAYERate = CDbl(node("PAYERate").InnerText.ToString.Trim)
+                    _employee.PAYERate = CDbl(node("PAYERate").InnerText.Trim)
                 End If
             End If
 
             If node("UnionRate") Is Nothing Then
                 _employee.UnionRate = 0.0
             Else
-                If node("UnionRate").InnerText.ToString.Trim = String.Empty Then
+                If node("UnionRate").InnerText.Trim = String.Empty Then
                     _employee.UnionRate = 0.0
                 Else
-                    _employee.UnionRate = CDbl(node("UnionRate").InnerText.ToString.Trim)
+                    _employee.UnionRate = CDbl(node("UnionRate").InnerText.Trim)
                 End If
             End If
 
-            _employee.NatureOfPerson = node("NatOfPers").InnerText.ToString.Trim
-            _employee.Annuity1 = node("AnnuityNo1").InnerText.ToString.Trim
-            _employee.Annuity2 = node("AnnuityNo2").InnerText.ToString.Trim
-            _employee.Annuity3 = node("AnnuityNo3").InnerText.ToString.Trim
-            _employee.Annuity4 = node("AnnuityNo4").InnerText.ToString.Trim
+            _employee.NatureOfPerson = node("NatOfPers").InnerText.Trim
+            _employee.Annuity1 = node("AnnuityNo1").InnerText.Trim
+            _employee.Annuity2 = node("AnnuityNo2").InnerText.Trim
+            _employee.Annuity3 = node("AnnuityNo3").InnerText.Trim
+            _employee.Annuity4 = node("AnnuityNo4").InnerText.Trim
 
-            _employee.Notes = node("Notes").InnerText.ToString.Trim
-            _employee.EnvelopeMessage = node("EnvelopeMessage").InnerText.ToString.Trim
+            _employee.Notes = node("Notes").InnerText.Trim
+            _employee.EnvelopeMessage = node("EnvelopeMessage").InnerText.Trim
 
             If node("TaxYearEndDate") IsNot Nothing Then
-                _employee.TaxYearEndDate = ConvertTextToDate(node("TaxYearEndDate").InnerText.ToString.Trim, "-")
+                _employee.TaxYearEndDate = ConvertTextToDate(node("TaxYearEndDate").InnerText.Trim, "-")
             End If
 
             If node("LeavePeriods") Is Nothing Then
                 _employee.LeavePeriods = 0.0
             Else
-                If node("LeavePeriods").InnerText.ToString.Trim = String.Empty Then
+                If node("LeavePeriods").InnerText.Trim = String.Empty Then
                     _employee.LeavePeriods = 0.0
                 Else
-                    _employee.LeavePeriods = CDbl(node("LeavePeriods").InnerText.ToString.Trim)
+                    _employee.LeavePeriods = CDbl(node("LeavePeriods").InnerText.Trim)
                 End If
             End If
 
             If node("LeaveDays") Is Nothing Then
                 _employee.LeaveDays = 0.0
             Else
-                If node("LeaveDays").InnerText.ToString.Trim = String.Empty Then
+                If node("LeaveDays").InnerText.Trim = String.Empty Then
                     _employee.LeaveDays = 0.0
                 Else
-                    _employee.LeaveDays = CDbl(node("LeaveDays").InnerText.ToString.Trim)
+                    _employee.LeaveDays = CDbl(node("LeaveDays").InnerText.Trim)
                 End If
             End If
 
-            _employee.LastActiveDate = ConvertTextToDate(node("LastActiveDate").InnerText.ToString.Trim, "-")
+            _employee.LastActiveDate = ConvertTextToDate(node("LastActiveDate").InnerText.Trim, "-")
             If node("LastBruto") Is Nothing Then
                 _employee.LastBruto = 0.0
             Else
-                If node("LastBruto").InnerText.ToString.Trim = String.Empty Then
+                If node("LastBruto").InnerText.Trim = String.Empty Then
                     _employee.LastBruto = 0.0
                 Else
-                    _employee.LastBruto = CDbl(node("LastBruto").InnerText.ToString.Trim)
+                    _employee.LastBruto = CDbl(node("LastBruto").InnerText.Trim)
                 End If
             End If
 
             If node("LastAddit") Is Nothing Then
                 _employee.LastEdit = 0.0
             Else
-                If node("LastAddit").InnerText.ToString.Trim = String.Empty Then
+                If node("LastAddit").InnerText.Trim = String.Empty Then
                     _employee.LastEdit = 0.0
                 Else
-                    _employee.LastEdit = CDbl(node("LastAddit").InnerText.ToString.Trim)
+                    _employee.LastEdit = CDbl(node("LastAddit").InnerText.Trim)
                 End If
             End If
 
             If node("LastDeduct") Is Nothing Then
                 _employee.LastDeduct = 0.0
             Else
-                If node("LastDeduct").InnerText.ToString.Trim = String.Empty Then
+                If node("LastDeduct").InnerText.Trim = String.Empty Then
                     _employee.LastDeduct = 0.0
                 Else
-                    _employee.LastDeduct = CDbl(node("LastDeduct").InnerText.ToString.Trim)
+                    _employee.LastDeduct = CDbl(node("LastDeduct").InnerText.Trim)
                 End If
             End If
 
             If node("LastNetto") Is Nothing Then
                 _employee.LastNetto = 0.0
             Else
-                If node("LastNetto").InnerText.ToString.Trim = String.Empty Then
+                If node("LastNetto").InnerText.Trim = String.Empty Then
                     _employee.LastNetto = 0.0
                 Else
-                    _employee.LastNetto = CDbl(node("LastNetto").InnerText.ToString.Trim)
+                    _employee.LastNetto = CDbl(node("LastNetto").InnerText.Trim)
                 End If
             End If
 
-            _employee.TempCoinGroup = node("TempCoinGroup").InnerText.ToString.Trim
-            _employee.IsActive = ConvertTextToBool(node("Active").InnerText.ToString.Trim)
+            _employee.TempCoinGroup = node("TempCoinGroup").InnerText.Trim
+            _employee.IsActive = ConvertTextToBool(node("Active").InnerText.Trim)
             ' An active worker always gets status "0". An inactive one takes Status, or "0" when
             ' it is missing or blank.
             If _employee.IsActive Then
@@ -1604,43 +1604,43 @@ Public Class ImportData
                 If node("Status") Is Nothing Then
                     _employee.Status = "0"
                 Else
-                    If node("Status").InnerText.ToString.Trim = String.Empty Then
+                    If node("Status").InnerText.Trim = String.Empty Then
                         _employee.Status = "0"
                     Else
-                        _employee.Status = node("Status").InnerText.ToString.Trim
+                        _employee.Status = node("Status").InnerText.Trim
                     End If
                 End If
             End If
 
-            _employee.RoundOff = ConvertTextToBool(node("RoundOff").InnerText.ToString.Trim)
-            _employee.DeductPAYE = ConvertTextToBool(node("DeductPAYE").InnerText.ToString.Trim)
-            _employee.DeductUnion = ConvertTextToBool(node("DeductUnion").InnerText.ToString.Trim)
-            _employee.DeductUIF = ConvertTextToBool(node("DeductUIF").InnerText.ToString.Trim)
-            _employee.Benefits = ConvertTextToBool(node("Benefits").InnerText.ToString.Trim)
-            _employee.IsTemporaryWorker = ConvertTextToBool(node("TempWorker").InnerText.ToString.Trim)
-            _employee.OverDeduct = ConvertTextToBool(node("OverDeduct").InnerText.ToString.Trim)
-            _employee.IsContractor = ConvertTextToBool(node("Contractor").InnerText.ToString.Trim)
-            _employee.PaymentMethod = node("PaymentMet").InnerText.ToString.Trim
-            _employee.OvertimeOn = node("OvertimeOn").InnerText.ToString.Trim
-            _employee.NewEmployee = ConvertTextToBool(node("New").InnerText.ToString.Trim)
-            _employee.OldActive = ConvertTextToBool(node("OldActive").InnerText.ToString.Trim)
-            _employee.Payslip = node("Payslip").InnerText.ToString.Trim
+            _employee.RoundOff = ConvertTextToBool(node("RoundOff").InnerText.Trim)
+            _employee.DeductPAYE = ConvertTextToBool(node("DeductPAYE").InnerText.Trim)
+            _employee.DeductUnion = ConvertTextToBool(node("DeductUnion").InnerText.Trim)
+            _employee.DeductUIF = ConvertTextToBool(node("DeductUIF").InnerText.Trim)
+            _employee.Benefits = ConvertTextToBool(node("Benefits").InnerText.Trim)
+            _employee.IsTemporaryWorker = ConvertTextToBool(node("TempWorker").InnerText.Trim)
+            _employee.OverDeduct = ConvertTextToBool(node("OverDeduct").InnerText.Trim)
+            _employee.IsContractor = ConvertTextToBool(node("Contractor").InnerText.Trim)
+            _employee.PaymentMethod = node("PaymentMet").InnerText.Trim
+            _employee.OvertimeOn = node("OvertimeOn").InnerText.Trim
+            _employee.NewEmployee = ConvertTextToBool(node("New").InnerText.Trim)
+            _employee.OldActive = ConvertTextToBool(node("OldActive").InnerText.Trim)
+            _employee.Payslip = node("Payslip").InnerText.Trim
             If Not node("LabourBroker") Is Nothing Then
-                _employee.IsLabourBroker = ConvertTextToBool(node("LabourBroker").InnerText.ToString.Trim)
+                _employee.IsLabourBroker = ConvertTextToBool(node("LabourBroker").InnerText.Trim)
             End If
             ' This runs after the earlier UIFreason block and always assigns, so a blank or
             ' missing value ends as "0".
             If node("UIFreason") Is Nothing Then
                 _employee.UIFReason = "0"
             Else
-                If node("UIFreason").InnerText.ToString.Trim = String.Empty Then
+                If node("UIFreason").InnerText.Trim = String.Empty Then
                     _employee.UIFReason = "0"
                 Else
-                    _employee.UIFReason = node("UIFreason").InnerText.ToString.Trim
+                    _employee.UIFReason = node("UIFreason").InnerText.Trim
                 End If
             End If
 
-            _employee.VacationType = node("VacationType").InnerText.ToString.Trim
+            _employee.VacationType = node("VacationType").InnerText.Trim
 
             ' Takes the "Number|Company" key built at the top. It must be copied here, before
             ' _legacyId is reused for the lookups below.
@@ -1649,42 +1649,42 @@ Public Class ImportData
             If node("Number") Is Nothing Then
                 _employee.EmployeeNumber = 0
             Else
-                If node("Number").InnerText.ToString.Trim = String.Empty Then
+                If node("Number").InnerText.Trim = String.Empty Then
                     _employee.EmployeeNumber = 0
                 Else
-                    _employee.EmployeeNumber = CInt(node("Number").InnerText.ToString.Trim)
+                    _employee.EmployeeNumber = CInt(node("Number").InnerText.Trim)
                 End If
             End If
 
             ' Each reference is resolved to a RecordID through its list, and each step overwrites
             ' _legacyId. If any reference is not found, the worker is left unsaved and no message
             ' is shown.
-            _legacyId = node("CoinGroup").InnerText.ToString.Trim
+            _legacyId = node("CoinGroup").InnerText.Trim
             Dim _coingroup As CoinGroup = _coingroups.Find(AddressOf GetCoinGroup)
             If _coingroup Is Nothing Then Exit Sub
             _employee.CoinGroupID = _coingroup.RecordID
             _legacyId = String.Empty
 
             ' Farms carry the old company ID as LegacyId, which is what this element holds.
-            _legacyId = node("Company").InnerText.ToString.Trim
+            _legacyId = node("Company").InnerText.Trim
             Dim _farm As Farm = _farms.Find(AddressOf GetFarm)
             If _farm Is Nothing Then Exit Sub
             _employee.FarmId = _farm.RecordID
             _legacyId = String.Empty
 
-            _legacyId = node("Language").InnerText.ToString.Trim
+            _legacyId = node("Language").InnerText.Trim
             Dim _language As Language = _languages.Find(AddressOf GetLanguage)
             If _language Is Nothing Then Exit Sub
             _employee.LanguageId = _language.RecordID
             _legacyId = String.Empty
 
-            _legacyId = node("JobDescr").InnerText.ToString.Trim
+            _legacyId = node("JobDescr").InnerText.Trim
             Dim _jobdescr As JobType = _jobtypes.Find(AddressOf GetJobType)
             If _jobdescr Is Nothing Then Exit Sub
             _employee.JobTypeId = _jobdescr.RecordID
             _legacyId = String.Empty
 
-            _legacyId = node("WorkGroup").InnerText.ToString.Trim
+            _legacyId = node("WorkGroup").InnerText.Trim
             ' Searched in _workergroups, which holds only groups saved during this run.
             Dim _empinfo As EmployeeGroup = _workergroups.Find(AddressOf GetEmployeeGroup)
             If _empinfo Is Nothing Then Exit Sub
@@ -1722,7 +1722,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddSettingsRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim _setting As New Setting(DDApplication.Manager.MasterEngine)
-        _legacyId = node("Setting_ID").InnerText.ToString.Trim
+        _legacyId = node("Setting_ID").InnerText.Trim
         Try
             Dim _item As Setting = _settings.Find(AddressOf GetSettings)
             If Not _item Is Nothing Then
@@ -1731,13 +1731,13 @@ Public Class ImportData
                 _setting.MarkOld()
             End If
 
-            _setting.SettingName = node("Setting_ID").InnerText.ToString.Trim
+            _setting.SettingName = node("Setting_ID").InnerText.Trim
             Try
                 If node("Setting_Value") Is Nothing Then
                     _setting.SettingValue = ""
                 Else
                     Try
-                        _setting.SettingValue = node("Setting_Value").InnerText.ToString.Trim
+                        _setting.SettingValue = node("Setting_Value").InnerText.Trim
                     Catch ex As Exception
                         _setting.SettingValue = ""
                     End Try
@@ -1775,7 +1775,7 @@ Public Class ImportData
     ''' </summary>
     Private Sub AddPayPeriodRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
         Dim PayPer As New PayPeriod(DDApplication.Manager.MasterEngine)
-        _legacyId = node("EndDate").InnerText.ToString.Trim
+        _legacyId = node("EndDate").InnerText.Trim
         Try
             Dim _item As PayPeriod = _payPeriod.Find(AddressOf GetPayPeriod)
             If Not _item Is Nothing Then
@@ -1783,9 +1783,9 @@ Public Class ImportData
                 _payPeriod.Remove(_item)
                 PayPer.MarkOld()
             End If
-            PayPer.Description = node("EndDate").InnerText.ToString.Trim
-            PayPer.StartDate = ConvertTextToDate(node("StartDate").InnerText.ToString.Trim, "-")
-            PayPer.EndDate = ConvertTextToDate(node("EndDate").InnerText.ToString.Trim, "-")
+            PayPer.Description = node("EndDate").InnerText.Trim
+            PayPer.StartDate = ConvertTextToDate(node("StartDate").InnerText.Trim, "-")
+            PayPer.EndDate = ConvertTextToDate(node("EndDate").InnerText.Trim, "-")
 
             If PayPer.IsSavable Then
                 PayPer.ApplyChanges()
