@@ -181,15 +181,13 @@ Public Class ImportData
     Public Sub ImportCSV(ByRef syncForm As Form, ByRef path As String)
         If System.IO.File.Exists(WorkingFilename) = False Then Exit Sub
 
-        ' Define the PersonFile stream
-        Dim PersonFile As New FileStream(path, FileMode.Open)
+        ' Define the file stream
+        Dim csvFile As New FileStream(path, FileMode.Open)
         ' Define the stream reader
-        Dim PDetailsReader As New StreamReader(PersonFile)
-        ' Declare the name variable
-        Dim strName As String
+        Dim csvReader As New StreamReader(csvFile)
         Dim strHeader As String
         ' Declare the variable we will use to store the line read from the file
-        Dim fileLine As String = PDetailsReader.ReadLine()
+        Dim fileLine As String = csvReader.ReadLine()
 
         PopulateWagesCollections()
 
@@ -203,16 +201,15 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnCoinGroups = False
                     End If
-                    strName = fileLine
                     ' The line after a section header is a column header and is not used.
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     ' A section ends at a line that starts with "[" or ends with "]", and that
                     ' header is then matched by the outer Select. A blank line or end of file also
                     ' ends the section, and then the outer loop ends too.
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddCoinGroupRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
                 Case "[Company]"
@@ -220,12 +217,11 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnCompany = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddCompanyRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
@@ -234,12 +230,11 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnWorkers = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkersRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
@@ -248,12 +243,11 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnWorkerGroups = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkerGroupsRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
@@ -262,12 +256,11 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnWorkerPayFields = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkerPayFieldRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
@@ -276,12 +269,11 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnJobDescriptions = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddJobDescriptionRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
@@ -290,12 +282,11 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnPayScreenFields = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddPayScreenFieldsRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
@@ -304,28 +295,26 @@ Public Class ImportData
                         IncrementProgressBar(syncForm)
                         blnLanguage = False
                     End If
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddLanguageRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
                 ' Settings has no flag and does not move the progress bar.
                 Case "[Settings]"
-                    strName = fileLine
-                    strHeader = PDetailsReader.ReadLine()
-                    fileLine = PDetailsReader.ReadLine()
+                    strHeader = csvReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddSettingRecord(fileLine, syncForm)
-                        fileLine = PDetailsReader.ReadLine()
+                        fileLine = csvReader.ReadLine()
                         If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case Else
-                    fileLine = PDetailsReader.ReadLine()
+                    fileLine = csvReader.ReadLine()
 
             End Select
 
@@ -333,8 +322,8 @@ Public Class ImportData
 
         DDApplication.Manager.ProgramEngine.ConnectionClose()
 
-        PDetailsReader.Close()
-        PersonFile.Close()
+        csvReader.Close()
+        csvFile.Close()
 
 
     End Sub
@@ -1111,8 +1100,8 @@ Public Class ImportData
             If Not _jobtype.IsValid Then
                 _jobtype.Description = node("Descr").InnerText.Trim & "(" & node("JobDescr").InnerText.Trim & ")"
                 If Not _jobtype.IsValid Then
-                    Dim coinForm As New frmJobType(_jobtype, False)
-                    If coinForm.ShowDialog() = DialogResult.OK Then
+                    Dim jobTypeForm As New frmJobType(_jobtype, False)
+                    If jobTypeForm.ShowDialog() = DialogResult.OK Then
                         _jobtypes.Add(_jobtype)
                     Else
                         MessageBox.Show("Export not completed, Rolling back the sync!", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1132,8 +1121,8 @@ Public Class ImportData
         Catch ex As Exception
             ErrorHandling.ErrorHandler.Handle(ex)
 
-            Dim coinForm As New frmJobType(_jobtype, False)
-            If coinForm.ShowDialog() = DialogResult.OK Then
+            Dim jobTypeForm As New frmJobType(_jobtype, False)
+            If jobTypeForm.ShowDialog() = DialogResult.OK Then
                 _jobtypes.Add(_jobtype)
             Else
                 MessageBox.Show("Export not completed, Rolling back the sync!", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1289,44 +1278,41 @@ Public Class ImportData
     ''' not found, the record is left unsaved without a message.
     ''' </summary>
     Private Sub AddWorkerPayFieldRecord(ByVal node As Xml.XmlNode, ByRef FormRef As Form)
-        Dim _empgroup As New EmployeePayField(DDApplication.Manager.MasterEngine)
+        Dim _emppayfield As New EmployeePayField(DDApplication.Manager.MasterEngine)
         _legacyId = node("WorkerNumber").InnerText.Trim & "|" & node("FieldNumber").InnerText.Trim
         Try
             DirectCast(FormRef.Controls("lblName"), Label).Text = DirectCast(FormRef.Controls("lblName"), Label).Text & "   " & node("WorkerNumber").InnerText.Trim
 
             Dim _item As EmployeePayField = _emppayfields.Find(AddressOf GetEmpPayField)
             If Not _item Is Nothing Then
-                _empgroup = _item
+                _emppayfield = _item
                 _emppayfields.Remove(_item)
-                _empgroup.MarkOld()
+                _emppayfield.MarkOld()
             End If
-            _empgroup.EmployeeId = node("WorkerNumber").InnerText.Trim
-            _empgroup.PayFieldId = node("FieldNumber").InnerText.Trim
-            _empgroup.FieldIni = CDbl(node("FieldIni").InnerText.Trim)
-            _empgroup.FieldValue = CDbl(node("FieldValue").InnerText.Trim)
+            _emppayfield.EmployeeId = node("WorkerNumber").InnerText.Trim
+            _emppayfield.PayFieldId = node("FieldNumber").InnerText.Trim
+            _emppayfield.FieldIni = CDbl(node("FieldIni").InnerText.Trim)
+            _emppayfield.FieldValue = CDbl(node("FieldValue").InnerText.Trim)
 
-            _empgroup.FieldIni = CDbl(node("FieldIni").InnerText)
-            _empgroup.FieldValue = CDbl(node("FieldValue").InnerText)
-
-            _empgroup.LegacyId = _legacyId
-            _empgroup.LegacyDbId = DbFilename
+            _emppayfield.LegacyId = _legacyId
+            _emppayfield.LegacyDbId = DbFilename
             ' GetEmployeeByNumber compares only the number part of each worker's key. The first
             ' worker with that number is used, whatever company it belongs to.
             _legacyId = node("WorkerNumber").InnerText.Trim
             Dim _emp As Employee = _employees.Find(AddressOf GetEmployeeByNumber)
             If _emp Is Nothing Then Exit Sub
-            _empgroup.EmployeeId = _emp.RecordID
+            _emppayfield.EmployeeId = _emp.RecordID
             _legacyId = String.Empty
 
             ' A pay field's key is the bare field number, as set by AddPayScreenFieldsRecord.
             _legacyId = node("FieldNumber").InnerText.Trim
             Dim _payfield As PayField = _payfields.Find(AddressOf GetPayField)
             If _payfield Is Nothing Then Exit Sub
-            _empgroup.PayFieldId = _payfield.RecordID
+            _emppayfield.PayFieldId = _payfield.RecordID
             _legacyId = String.Empty
             Application.DoEvents()
-            _empgroup.ApplyChanges()
-            _emppayfields.Add(_empgroup)
+            _emppayfield.ApplyChanges()
+            _emppayfields.Add(_emppayfield)
 
             _legacyId = String.Empty
         Catch ex As Exception
@@ -1750,7 +1736,6 @@ Public Class ImportData
                 _setting.ApplyChanges()
                 _settings.Add(_setting)
             Else
-                Dim err As String = "eeerrrr"
                 ' An existing setting that needs no save stays in the list.
                 If Not _item Is Nothing Then _settings.Add(_item)
             End If
@@ -1868,8 +1853,8 @@ Public Class ImportData
         ' The form must hold a ProgressBar named "pbrStatus" directly in Controls. Each call adds
         ' 10, and a Value above Maximum throws. With the default Maximum of 100, at most ten calls
         ' fit; the eight CSV sections that call this reach 80.
-        Dim intVal As ProgressBar = DirectCast(FormRef.Controls("pbrStatus"), ProgressBar)
-        intVal.Value = intVal.Value + 10
+        Dim bar As ProgressBar = DirectCast(FormRef.Controls("pbrStatus"), ProgressBar)
+        bar.Value = bar.Value + 10
     End Sub
 
     Private Function GetJobType(ByVal item As JobType) As Boolean
@@ -1905,10 +1890,7 @@ Public Class ImportData
     End Function
 
     Private Function GetEmployeeByNumber(ByVal item As Employee) As Boolean
-        Dim getid As String = item.LegacyId
-        Dim splitid() As String = getid.Split("|"c)
-        Dim _id As String = splitid(0)
-        If _id = _legacyId Then Return True
+        If item.LegacyId.Split("|"c)(0) = _legacyId Then Return True
         Return False
     End Function
 
