@@ -188,11 +188,11 @@ Public Class ApplicationManager
     ''' </summary>
     ''' <returns>A connection string that can be assigned to an ADO.NET connection.</returns>
     Protected Overloads Overrides Function GetProgramConnectionString() As String
-        Dim o As New Data.JetDBConnectionStringBuilder
+        Dim builder As New Data.JetDBConnectionStringBuilder
         ' The path is relative to the application folder, not the working directory.
-        o.DataSource = System.IO.Path.Combine(ApplicationPathInternal, "Data\Equity.mdb")
+        builder.DataSource = System.IO.Path.Combine(ApplicationPathInternal, "Data\Equity.mdb")
 
-        Return o.ConnectionString
+        Return builder.ConnectionString
 
     End Function
 
