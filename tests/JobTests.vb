@@ -1,12 +1,12 @@
 Imports System.Xml
 
 ''' <summary>
-''' One test a job of shared/DESIGN.md, J2 to J6.
+''' One test a job, each started as the calling program starts it.
 ''' </summary>
 Public Class JobTests
 
     <Fact>
-    Public Sub J2_ExportsDls1DatabaseToXml()
+    Public Sub ExportsDls1DatabaseToXml()
         Dim folder As String = NewFolder()
         Dim db As String = MakeDatabase(Path.Combine(folder, "wages.mdb"), "wages",
             "INSERT INTO Company (ID, TradeName, CompanyName) VALUES (3, 'Acme Holdings', 'Acme Farm')",
@@ -44,7 +44,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J3_ExportsMasterDatabaseToCsv()
+    Public Sub ExportsMasterDatabaseToCsv()
         Dim folder As String = NewFolder()
         Dim db As String = MasterWithRows(folder)
         Environment.CurrentDirectory = folder
@@ -64,7 +64,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_ExportsMasterDatabaseToXml()
+    Public Sub ExportsMasterDatabaseToXml()
         Dim folder As String = NewFolder()
         Dim db As String = MasterWithRows(folder)
         Dim output As String = Path.Combine(folder, "out.xml")
@@ -80,7 +80,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_ImportsDlsXmlIntoMasterDatabase()
+    Public Sub ImportsDlsXmlIntoMasterDatabase()
         Dim folder As String = NewFolder()
         Dim db As String = MakeDatabase(Path.Combine(folder, "master.mdb"), "master")
 
@@ -103,7 +103,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_ImportsCsvIntoDls1Database()
+    Public Sub ImportsCsvIntoDls1Database()
         Dim folder As String = NewFolder()
         Dim db As String = MakeDatabase(Path.Combine(folder, "wages.mdb"), "wages",
             "INSERT INTO CoinGroups VALUES ('A', 'Old')")
