@@ -364,8 +364,8 @@ Public Class ExportData
 
                     ' Line feeds and carriage returns are stripped so a multi-line formula stays
                     ' on one CSV line. A formula holding a comma is quoted.
-                    FormulaString = CType(PayFieldRow("Formula"), String).Replace(Chr(10), "")
-                    FormulaString = FormulaString.Replace(Chr(13), "")
+                    FormulaString = CType(PayFieldRow("Formula"), String).Replace(ControlChars.Lf, "")
+                    FormulaString = FormulaString.Replace(ControlChars.Cr, "")
 
                     If Convert.ToBoolean(InStr(FormulaString, "IF A025 >= B004 THEN B = 1 ENDIF")) = True Then Application.DoEvents()
 
@@ -463,7 +463,7 @@ Public Class ExportData
 
         myStreamWriter = New StreamWriter(myFileStream)
 
-        myStreamWriter.WriteLine("<?xml version=" & Chr(34) & "1.0" & Chr(34) & " standalone=" & Chr(34) & "yes" & Chr(34) & "?>")
+        myStreamWriter.WriteLine("<?xml version=" & ControlChars.Quote & "1.0" & ControlChars.Quote & " standalone=" & ControlChars.Quote & "yes" & ControlChars.Quote & "?>")
         myStreamWriter.WriteLine("<DhMaster>")
 
         ' The header writer is closed here because MainMasterXML reopens WorkingFilename for
@@ -774,7 +774,7 @@ Public Class ExportData
 
         myStreamWriter = New StreamWriter(myFileStream)
 
-        myStreamWriter.WriteLine("<?xml version=" & Chr(34) & "1.0" & Chr(34) & " standalone=" & Chr(34) & "yes" & Chr(34) & "?>")
+        myStreamWriter.WriteLine("<?xml version=" & ControlChars.Quote & "1.0" & ControlChars.Quote & " standalone=" & ControlChars.Quote & "yes" & ControlChars.Quote & "?>")
         myStreamWriter.WriteLine("<DLS>")
 
         myStreamWriter.Close()

@@ -125,7 +125,7 @@ Namespace Business
             ' A value holding a comma or a quote is written between quotes, its quotes doubled, so
             ' that SplitCSVLine reads it back as one value.
             Dim text As String = CStr(value)
-            If text.Contains(",") OrElse text.Contains(Chr(34)) Then Return Chr(34) & text.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34)
+            If text.Contains(",") OrElse text.Contains(ControlChars.Quote) Then Return ControlChars.Quote & text.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote
             Return text
         End Function
 
