@@ -502,7 +502,7 @@ Public Class ExportData
             Connection.Open()
             Return True
 
-        Catch Except As Exception
+        Catch ex As Exception
             Try
 
                 Application.DoEvents()
@@ -510,7 +510,7 @@ Public Class ExportData
                 Connection.Open()
                 Return True
 
-            Catch Except2 As Exception
+            Catch ex2 As Exception
                 Try
 
                     Application.DoEvents()
@@ -518,7 +518,7 @@ Public Class ExportData
                     Connection.Open()
                     Return True
 
-                Catch Except21 As Exception
+                Catch ex3 As Exception
 
                     Try
 
@@ -527,9 +527,9 @@ Public Class ExportData
                         Connection.Open()
                         Return True
 
-                    Catch Except211 As Exception
+                    Catch ex4 As Exception
 
-                        MsgBox.ErrorOK("Connection", Except211.Message)
+                        MsgBox.ErrorOK("Connection", ex4.Message)
 
                         Return False
 

@@ -1800,18 +1800,18 @@ Public Class ImportData
             Dim even As Integer = CInt(strID.Substring(0, 1)) + CInt(strID.Substring(2, 1)) _
                                 + CInt(strID.Substring(4, 1)) + CInt(strID.Substring(6, 1)) + CInt(strID.Substring(8, 1)) _
                                 + CInt(strID.Substring(10, 1))
-            Dim tmp1 As Integer = CInt(strID.Substring(1, 1) + strID.Substring(3, 1) + strID.Substring(5, 1) _
+            Dim doubledOdd As Integer = CInt(strID.Substring(1, 1) + strID.Substring(3, 1) + strID.Substring(5, 1) _
                                 + strID.Substring(7, 1) + strID.Substring(9, 1) + strID.Substring(11, 1)) * 2
             Dim odd As Integer = 0
-            For i As Integer = 0 To CStr(tmp1).Length - 1
-                odd = odd + CInt(CStr(tmp1).Substring(i, 1))
+            For i As Integer = 0 To CStr(doubledOdd).Length - 1
+                odd = odd + CInt(CStr(doubledOdd).Substring(i, 1))
             Next
 
-            Dim temp As Integer = even + odd
+            Dim total As Integer = even + odd
             ' The "00" padding keeps Substring(1, 1) in range when the total has one digit. For a
             ' two-digit total it picks the units digit.
-            Dim cd As Integer = (10 - CInt((CStr(temp) + "00").Substring(1, 1))) Mod 10
-            If cd = CInt(strID.Substring(12, 1)) Then
+            Dim checkDigit As Integer = (10 - CInt((CStr(total) + "00").Substring(1, 1))) Mod 10
+            If checkDigit = CInt(strID.Substring(12, 1)) Then
                 Return True
             Else
                 Return False
