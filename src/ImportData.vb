@@ -210,7 +210,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddCoinGroupRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
                 Case "[Company]"
                     If blnCompany = True Then
@@ -222,7 +221,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddCompanyRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case "[Workers]"
@@ -235,7 +233,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkersRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case "[WorkerGroups]"
@@ -248,7 +245,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkerGroupsRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case "[WorkerPayFields]"
@@ -261,7 +257,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddWorkerPayFieldRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case "[JobDescriptions]"
@@ -274,7 +269,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddJobDescriptionRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case "[PayScreenFields]"
@@ -287,7 +281,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddPayScreenFieldsRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case "[Language]"
@@ -300,7 +293,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddLanguageRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 ' Settings has no flag and does not move the progress bar.
@@ -310,7 +302,6 @@ Public Class ImportData
                     Do Until fileLine = Nothing OrElse fileLine(0) = "[" OrElse fileLine.Substring(fileLine.Length - 1, 1) = "]"
                         AddSettingRecord(fileLine, syncForm)
                         fileLine = csvReader.ReadLine()
-                        If fileLine = Nothing Then Exit Do
                     Loop
 
                 Case Else
